@@ -1,0 +1,172 @@
+Imports MySql.Data.MySqlClient
+Partial Public Class WMSINWUpdt
+    Inherits System.Windows.Forms.Form
+
+    'Flags to set if table is in AtAdd/Edit Mode
+    Dim CurRec As VariantType                               'Navigation Pointer
+    Dim AddMode As VariantType                              'Append/Edt Mode Status
+    Dim misErrors As VariantType                            'Validation Error Counter
+    Dim mQuery As String                                    'SQL String Pointer
+    Dim mErrMessage As String                               'Error String Pointer
+    Dim AlowAdd As Boolean                                  'Access Rights for Append Mode
+    Dim AlowEdt As Boolean                                  'Access Rights for Edit Mode
+    Dim AlowDel As Boolean                                  'Access Rights for Delete Mode
+    Dim AlowPrnt As Boolean                                 'Access Rights for Print Mode 
+
+    'Sub Routines Used for this Interface
+    Private Sub ActiForm()
+       
+        TabControl1.SelectedTab = TabPage1
+
+        If AddMode >= 1 And sEdtdateAlow >= 1 Then
+            vochdate.Enabled = True
+        Else
+            vochdate.Enabled = False
+        End If
+        transcontact.ReadOnly = (AddMode < 1)
+        vehicleno.ReadOnly = (AddMode < 1)
+
+        trantype.Enabled = (AddMode >= 1)
+
+        corrcode.ReadOnly = (AddMode < 1)
+        h_corrcode.Enabled = (AddMode >= 1)
+        corrdesc.ReadOnly = True
+        remarks.ReadOnly = (AddMode < 1)
+        refno.ReadOnly = (AddMode < 1)
+        DataGridView1.ReadOnly = (AddMode < 1)
+        BAdd.Enabled = (AddMode >= 1)
+        BDel.Enabled = (AddMode >= 1)
+
+        txtlocacode.Visible = (AddMode >= 1)
+        locacode.Visible = (AddMode >= 1)
+        txtitemdesc.Visible = (AddMode >= 1)
+        itemdesc.Visible = (AddMode >= 1)
+        txtitemid.Visible = (AddMode >= 1)
+        itemcode.Visible = (AddMode >= 1)
+        txtstockqty.Visible = (AddMode >= 1)
+        stockqty.Visible = (AddMode >= 1)
+        stocktypedesc.Enabled = (AddMode >= 1)
+
+        transcode.ReadOnly = (AddMode < 1)
+        h_transcode.Enabled = (AddMode >= 1)
+        transname.ReadOnly = True
+        vehicleno.ReadOnly = (AddMode < 1)
+        transcontact.ReadOnly = (AddMode < 1)
+        fromlocation.ReadOnly = (AddMode < 1)
+        tolocation.ReadOnly = (AddMode < 1)
+        refbrancode.Enabled = (AddMode >= 1)
+
+        If CurRec <> VariantType.Empty Then
+            cmdPick.Enabled = False
+            trantype.Enabled = False
+        End If
+        On Error Resume Next
+        If AddMode >= 1 Then
+            Me.locacode.Text = Me.DataGridView1.CurrentRow.Cells(1).Value
+            Me.itemcode.Text = Me.DataGridView1.CurrentRow.Cells("itemcode").Value
+            Me.itemdesc.Text = Me.DataGridView1.CurrentRow.Cells(5).Value
+        End If
+        On Error GoTo 0
+        ButtRefr()
+        If AddMode = VariantType.Empty Then
+            Panel1.Enabled = True
+            Panel1.BackColor = Color.LightGray
+        Else
+            Panel1.Enabled = True
+            Panel1.BackColor = Color.Transparent
+            If Me.vochdate.Enabled = True Then
+                vochdate.Focus()
+            End If
+        End If
+    End Sub
+    Private Sub ButtRefr()
+        cmdNew.Enabled = False
+        cmdEdt.Enabled = False
+        cmdDel.Enabled = False
+        cmdSav.Enabled = False
+        cmdRev.Enabled = False
+        cmdExt.Enabled = True
+        cmdPrnt.Enabled = False
+        cmdPrev.Enabled = False
+        cmdNext.Enabled = False
+        cmdSwBranch.Enabled = False
+        If AddMode = VariantType.Empty Then
+            cmdSwBranch.Enabled = True
+            cmdNew.Enabled = AlowAdd
+            cmdEdt.Enabled = AlowEdt And (CurRec > 0 And Not isCancel.Visible)
+            cmdDel.Enabled = AlowDel And (CurRec > 0 And Not isCancel.Visible)
+            cmdPrnt.Enabled = AlowPrnt And (CurRec > 0 And Not isCancel.Visible)
+            cmdSav.Enabled = False
+            cmdRev.Enabled = False
+            cmdExt.Enabled = True
+            cmdPrev.Enabled = True
+            cmdNext.Enabled = True
+        Else
+            cmdSav.Enabled = True
+            cmdRev.Enabled = True
+        End If
+    End Sub
+    Private Sub cmdNew_Click(sender As System.Object, e As System.EventArgs) Handles cmdNew.Click
+        TabControl1.SelectedTab = TabPage1
+        If AddMode = VariantType.Empty Then
+            AddMode = VariantType.Null
+            CurRec = VariantType.Empty
+            InitReco()
+        Else
+        End If
+    End Sub
+    Private Sub cmdEdt_Click(sender As System.Object, e As System.EventArgs) Handles cmdEdt.Click
+        TabControl1.SelectedTab = TabPage1
+        If AddMode = VariantType.Empty Then AddMode = VariantType.Null
+        ActiForm()
+    End Sub
+    Private Sub cmdDel_Click(sender As System.Object, e As System.EventArgs) Handles cmdDel.Click
+        TabControl1.SelectedTab = TabPage1
+        Dim ntmp As Object
+        If AddMode = VariantType.Empty Then
+            Dim ddc As Date
+            Dim sPostDate As String
+            ddc = vochdate.Value
+            sPostDate = ""
+            sPostDate = getitem(dsnCompType, dsnCompStr, "select max(postdate) as postdate from adsetup ")
+            If IsDBNull(sPostDate) Then
+            ElseIf Len(Trim(sPostDate)) <= 0 Then
+            ElseIf Format(ddc, sDtQuery) <= Trim(sPostDate) Then
+                ntmp = MsgBox("Cannot delete transactions in Posted Period", MsgBoxStyle.OkOnly, "WARNING")
+                misErrors += 1
+            End If
+            If misErrors > 0 Then
+                Exit Sub
+            End If
+            ntmp = MsgBox("Are You Sure, Cancel this document ?", MsgBoxStyle.YesNo, "Question")
+            If ntmp = MsgBoxResult.Yes Then
+                misErrors = VariantType.Empty
+                mErrMessage = ""
+                mQuery = "Update wmstran" & sYearTag & " set "
+                mQuery &= "iscancel=1 "
+                mQuery &= "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
+                mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                If Len(Trim(mErrMessage)) <= 0 Then
+                    mQuery = "Update glmast" & sYearTag & " set "
+                    mQuery &= "iscancel=1,"
+                    mQuery &= "cancuser='" & Replace(sUserId, "'", "''") & "',"
+                    mQuery &= "cancdttm='" & Format(Now(), "yyyy/MM/dd HH:mm") & "' "
+                    mQuery &= "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
+                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                End If
+                If Len(Trim(mErrMessage)) > 0 Then
+                    misErrors += 1
+                    txtMessage.Text = mErrMessage
+                    MsgBox("Deletion Failed ...... " & Trim(mErrMessage))
+                    Exit Sub
+                Else
+                    MsgBox("Document Deletion/Cancelled Seccessfully!")
+                    vochno.Text = ""   'force new
+                    AddMode = VariantType.Empty
+                    CurRec = VariantType.Empty
+                    InitReco()
+                End If
+            End If
+        End If
+    End Sub
+End Class
