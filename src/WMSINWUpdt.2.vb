@@ -3,6 +3,7 @@ Partial Public Class WMSINWUpdt
     Inherits System.Windows.Forms.Form
 
     'Flags to set if table is in AtAdd/Edit Mode
+    Dim ActiInit As VariantType                             'Initialisation Status
     Dim CurRec As VariantType                               'Navigation Pointer
     Dim AddMode As VariantType                              'Append/Edt Mode Status
     Dim misErrors As VariantType                            'Validation Error Counter

@@ -71,7 +71,7 @@ Partial Public Class WMSINWUpdt
         End Select
         Return wasHandled
     End Function
-    Private Sub POUpdtPUR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub POUpdtPUR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim mmRs As DataTable
         Dim DLLname As String
         Dim sVersion As String = ""
