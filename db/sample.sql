@@ -4,7 +4,7 @@ insert into adbranches (brancode, brandesc) values (1, 'Main Warehouse'), (2, 'C
 insert into icstocktypes (stocktypecode, stocktypedesc) values (1, 'Good Stock'), (2, 'Damaged Stock');
 
 insert into adsetup (brancode, defaloca, finyrstart, finyrend, postdate) values
-  (1, 1, curdate() - interval 6 month, curdate() + interval 6 month, date_format(curdate() - interval 3 month, '%Y-%m-%d')),
+  (1, 2, curdate() - interval 6 month, curdate() + interval 6 month, date_format(curdate() - interval 3 month, '%Y-%m-%d')),
   (2, 1, curdate() - interval 6 month, curdate() + interval 6 month, date_format(curdate() - interval 3 month, '%Y-%m-%d'));
 
 insert into glaccts (brancode, acctcode, acctdesc, strno) values
@@ -17,7 +17,7 @@ insert into glaccts (brancode, acctcode, acctdesc, strno) values
   (2, 'T001', 'Speedy Transport', 'GST-T001');
 
 insert into icloca (brancode, locacode, locadesc, iscancel, inactive) values
-  (1, 1, 'Main Store', 0, 0), (1, 2, 'Cold Store', 0, 0), (1, 3, 'Old Store', 1, 0),
+  (1, 1, 'Main Store', 0, 0), (1, 2, 'Inward Bay', 0, 0), (1, 3, 'Old Store', 1, 0),
   (2, 1, 'Depot Store', 0, 0);
 
 insert into icitembrands (brandcode, branddesc) values (1, 'Acme'), (2, 'Generic');

@@ -28,6 +28,7 @@ Partial Public Class WMSINWUpdt
         vehicleno.ReadOnly = (AddMode < 1)
 
         trantype.Enabled = (AddMode >= 1)
+        cmdPick.Enabled = (AddMode >= 1)
 
         corrcode.ReadOnly = (AddMode < 1)
         h_corrcode.Enabled = (AddMode >= 1)
@@ -65,7 +66,7 @@ Partial Public Class WMSINWUpdt
         If AddMode >= 1 Then
             Me.locacode.Text = Me.DataGridView1.CurrentRow.Cells(1).Value
             Me.itemcode.Text = Me.DataGridView1.CurrentRow.Cells("itemcode").Value
-            Me.itemdesc.Text = Me.DataGridView1.CurrentRow.Cells(5).Value
+            Me.itemdesc.Text = Me.DataGridView1.CurrentRow.Cells("itemdesc").Value
         End If
         On Error GoTo 0
         ButtRefr()
@@ -129,6 +130,7 @@ Partial Public Class WMSINWUpdt
             Dim sPostDate As String
             ddc = vochdate.Value
             sPostDate = ""
+            misErrors = VariantType.Empty
             sPostDate = getitem(dsnCompType, dsnCompStr, "select max(postdate) as postdate from adsetup ")
             If IsDBNull(sPostDate) Then
             ElseIf Len(Trim(sPostDate)) <= 0 Then

@@ -43,12 +43,7 @@ Partial Public Class WMSINWUpdt
         On Error Resume Next
         With DataGridView1
             If Not .CurrentRow.IsNewRow Then
-                ' A null in cell 15 counts as 0. Any non-zero value blocks the delete.
-                If IIf(IsDBNull(.CurrentRow.Cells(15).Value), 0, Val(.CurrentRow.Cells(15).Value)) <> 0 Then
-                    MsgBox("Row cannot be deleted!")
-                Else
-                    .Rows.Remove(.CurrentRow)
-                End If
+                .Rows.Remove(.CurrentRow)
             End If
         End With
         On Error GoTo 0
@@ -188,7 +183,7 @@ Partial Public Class WMSINWUpdt
             ' Rows come only from BAdd, so the grid never has a blank new-row placeholder, and the
             ' last row is always a real one.
             .AllowUserToAddRows = False
-            ' Deleting goes through BDel, which can refuse a row.
+            ' Deleting goes through BDel.
             .AllowUserToDeleteRows = False
             .AllowUserToResizeColumns = True
             ' This runs on every load, so clearing first stops columns from being added twice.

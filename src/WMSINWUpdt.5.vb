@@ -320,7 +320,7 @@ Partial Public Class WMSINWUpdt
                     ' Val makes blank or non-numeric text 0, so only a value that parses as
                     ' negative is refused.
                     If Val(.CurrentRow.Cells("qty").Value) < 0 Then
-                        mErrMessage = "Negative Quantity is not allowed!"
+                        TxtMessage.Text = "Negative Quantity is not allowed!"
                         .CurrentCell.Selected = True
                         Beep()
                         ' Leaving here skips RefrTotal, so the quantity total keeps its previous
@@ -375,6 +375,18 @@ Partial Public Class WMSINWUpdt
 
 
     Private Sub CompanyProfileToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+        ' Export to Excel: the grid's text columns and lines as CSV, which Excel opens.
+        Dim aCols As List(Of DataGridViewTextBoxColumn) = DataGridView1.Columns.OfType(Of DataGridViewTextBoxColumn).ToList
+        Dim CsvField As Func(Of Object, String) = Function(v) IIf(CStr(v & "").IndexOfAny(("," & Chr(34) & vbCrLf).ToCharArray) >= 0, Chr(34) & Replace(v & "", Chr(34), Chr(34) & Chr(34)) & Chr(34), v & "")
+        Using sfd As New SaveFileDialog With {.Filter = "CSV (Excel) (*.csv)|*.csv", .DefaultExt = "csv", .FileName = Trim(vochtype.Text) & Trim(vochno.Text) & ".csv"}
+            If sfd.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Dim sb As New System.Text.StringBuilder
+            sb.AppendLine(String.Join(",", aCols.Select(Function(c) CsvField(c.HeaderText))))
+            For Each row As DataGridViewRow In DataGridView1.Rows
+                sb.AppendLine(String.Join(",", aCols.Select(Function(c) CsvField(row.Cells(c.Index).Value))))
+            Next
+            System.IO.File.WriteAllText(sfd.FileName, sb.ToString)
+        End Using
     End Sub
 
     Private Sub ExitToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem2.Click
