@@ -28,10 +28,11 @@ Public Module Harness
         End Using
     End Sub
 
-    Public Function OpenForm(Optional ByVal sExtra As String = "", Optional ByVal sAccess As String = "1111", Optional ByVal args() As String = Nothing, Optional ByVal sItemBase As String = "ITEMCODE") As WMSINWUpdt
+    Public Function OpenForm(Optional ByVal sExtra As String = "", Optional ByVal sAccess As String = "1111", Optional ByVal args() As String = Nothing, Optional ByVal sItemBase As String = "ITEMCODE", Optional ByVal bShow As Boolean = True) As WMSINWUpdt
         ResetDatabase(sExtra)
         menu.Menu.Configure(Settings(sAccess, sItemBase), If(args, New String() {}))
         Dim frm As New WMSINWUpdt
+        If Not bShow Then Return frm
         frm.Show()
         Application.DoEvents()
         Return frm
