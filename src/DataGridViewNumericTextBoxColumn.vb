@@ -6,41 +6,29 @@ Public Class DataGridViewNumericTextBoxColumn
     Inherits DataGridViewTextBoxColumn
 
     Public Property AllowDecimal As Boolean
+    Private WithEvents grid As DataGridView
 
-    Public Sub New()
-        CellTemplate = New DataGridViewNumericTextBoxCell
+    Protected Overrides Sub OnDataGridViewChanged()
+        MyBase.OnDataGridViewChanged()
+        grid = DataGridView
     End Sub
 
-    Public Overrides Function Clone() As Object
-        Dim col As DataGridViewNumericTextBoxColumn = MyBase.Clone()
-        col.AllowDecimal = AllowDecimal
-        Return col
-    End Function
-End Class
+    ' The editing text box may serve other columns too, so the filter is attached only while a
+    ' cell of this column is edited.
+    Private Sub grid_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles grid.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf box_KeyPress
+        If grid.CurrentCell.OwningColumn Is Me Then AddHandler e.Control.KeyPress, AddressOf box_KeyPress
+    End Sub
 
-Public Class DataGridViewNumericTextBoxCell
-    Inherits DataGridViewTextBoxCell
-
-    Public Overrides ReadOnly Property EditType As Type
-        Get
-            Return GetType(DataGridViewNumericTextBoxEditingControl)
-        End Get
-    End Property
-End Class
-
-Public Class DataGridViewNumericTextBoxEditingControl
-    Inherits DataGridViewTextBoxEditingControl
-
-    Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
-        Dim col As DataGridViewNumericTextBoxColumn = TryCast(EditingControlDataGridView.Columns(EditingControlDataGridView.CurrentCell.ColumnIndex), DataGridViewNumericTextBoxColumn)
+    Private Sub box_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim box As TextBox = sender
         ' The text as it would stand without the selection, which the key replaces.
-        Dim sRest As String = Text.Remove(SelectionStart, SelectionLength)
+        Dim sRest As String = box.Text.Remove(box.SelectionStart, box.SelectionLength)
         If Char.IsControl(e.KeyChar) Or Char.IsDigit(e.KeyChar) Then
-        ElseIf e.KeyChar = "-"c And SelectionStart = 0 And Not sRest.Contains("-") Then
-        ElseIf e.KeyChar = "."c And col IsNot Nothing AndAlso col.AllowDecimal And Not sRest.Contains(".") Then
+        ElseIf e.KeyChar = "-"c And box.SelectionStart = 0 And Not sRest.Contains("-") Then
+        ElseIf e.KeyChar = "."c And AllowDecimal And Not sRest.Contains(".") Then
         Else
             e.Handled = True
         End If
-        MyBase.OnKeyPress(e)
     End Sub
 End Class

@@ -34,7 +34,7 @@ Partial Public Class WMSINWUpdt
             .Rows.Add(New Object() {Val(DataGridView1.Rows.Count.ToString) + 1})
             ' With no placeholder row, the last row is the one just added. It takes the default
             ' store.
-            .Rows(DataGridView1.Rows.Count - 1).Cells("locacode").Value = mlocacode_defa
+            .Rows(DataGridView1.Rows.Count - 1).Cells("locacode").Value = CStr(mlocacode_defa)
         End With
         On Error GoTo 0
         DataGridView1.Focus()

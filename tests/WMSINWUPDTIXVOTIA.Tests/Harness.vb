@@ -78,7 +78,8 @@ End Module
 
 ''' <summary>
 ''' Answers the modal windows that open while it lives, in order: a DialogResult closes a message box
-''' with that answer, a String picks that row in a lookup, and Nothing cancels. It records the text of
+''' with that answer, a String picks that row in a lookup, an Action(Of Form) works the window itself,
+''' and Nothing cancels. It records the text of
 ''' each message box and the title of each other window.
 ''' </summary>
 Public Class Dialogs
@@ -102,7 +103,10 @@ Public Class Dialogs
             tmr.Stop()
             Dim answer As Object = If(answers.Count > 0, answers.Dequeue, Nothing)
             Dim fText As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-            If fText IsNot Nothing Then
+            If TypeOf answer Is Action(Of Form) Then
+                Seen.Add(f.Text)
+                CType(answer, Action(Of Form))(f)
+            ElseIf fText IsNot Nothing Then
                 Seen.Add(fText.GetValue(f))
                 f.DialogResult = If(answer, DialogResult.OK)
             ElseIf TypeOf f Is HelpForm Then
