@@ -30,8 +30,9 @@ Partial Public Class WMSINWUpdt
         ' Any failure while adding is skipped silently, and focus still moves to the grid.
         On Error Resume Next
         With DataGridView1
-            ' The new line is numbered one past the current count. With 3 rows, it gets 4.
-            .Rows.Add(New Object() {Val(DataGridView1.Rows.Count.ToString) + 1})
+            ' The new line is numbered one past the highest number, so it never repeats the number of
+            ' a line still there after a delete. With lines 1 and 3, it gets 4.
+            .Rows.Add(New Object() {DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Val(r.Cells("tranno").Value)).DefaultIfEmpty(0).Max + 1})
             ' With no placeholder row, the last row is the one just added. It takes the default
             ' store.
             .Rows(DataGridView1.Rows.Count - 1).Cells("locacode").Value = CStr(mlocacode_defa)

@@ -1,6 +1,3 @@
-Imports System.Collections.Specialized
-Imports System.Reflection
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>Opens the screen as the menu stand-in does, on a fresh test database, and drives it.</summary>

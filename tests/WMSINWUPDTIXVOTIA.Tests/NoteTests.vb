@@ -102,11 +102,11 @@ Public Class NoteTests
             frm.remarks.Text = "changed"
             frm.vehicleno.Text = "KA-99"
             Dim grid As DataGridView = frm.DataGridView1
-            frm.BAdd.PerformClick()
-            TypeCell(grid, 2, "itemcode", "ITM003")
-            TypeCell(grid, 2, "qty", "7")
             grid.CurrentCell = grid.Rows(0).Cells("itemcode")
             frm.BDel.PerformClick()
+            frm.BAdd.PerformClick()
+            TypeCell(grid, 1, "itemcode", "ITM003")
+            TypeCell(grid, 1, "qty", "7")
             frm.cmdSav.PerformClick()
             Assert.Empty(dlg.Seen)
             Assert.False(frm.cmdSav.Enabled)

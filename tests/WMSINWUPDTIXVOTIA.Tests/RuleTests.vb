@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class RuleTests
     <Fact>
     Public Sub GridChecks_RejectUnknownStoresAndItemsAndLookUpLists()
