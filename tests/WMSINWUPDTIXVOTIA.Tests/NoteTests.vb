@@ -99,6 +99,7 @@ Public Class NoteTests
     Public Sub Edit_SavesHeaderAndExactlyTheGridLines()
         Using frm As WMSINWUpdt = OpenForm(NoteSql("00000001", "curdate()", "1,ITM001,5", "2,ITM002,4"), args:={"1", "00000001"}), dlg As New Dialogs()
             frm.cmdEdt.PerformClick()
+            Assert.Equal("1 ITM001 Steel Bolts M8", frm.locacode.Text & " " & frm.itemcode.Text & " " & frm.itemdesc.Text)
             frm.remarks.Text = "changed"
             frm.vehicleno.Text = "KA-99"
             Dim grid As DataGridView = frm.DataGridView1
