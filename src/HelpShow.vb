@@ -101,7 +101,6 @@ Public Class HelpForm
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
-        sResult = ""
         DialogResult = DialogResult.Cancel
     End Sub
 End Class

@@ -377,7 +377,12 @@ Partial Public Class WMSINWUpdt
     Private Sub CompanyProfileToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CompanyProfileToolStripMenuItem.Click
         ' Export to Excel: the grid's text columns and lines as CSV, which Excel opens.
         Dim aCols As List(Of DataGridViewTextBoxColumn) = DataGridView1.Columns.OfType(Of DataGridViewTextBoxColumn).ToList
-        Dim CsvField As Func(Of Object, String) = Function(v) IIf(CStr(v & "").IndexOfAny(("," & Chr(34) & vbCrLf).ToCharArray) >= 0, Chr(34) & Replace(v & "", Chr(34), Chr(34) & Chr(34)) & Chr(34), v & "")
+        Dim CsvField As Func(Of Object, String) =
+            Function(v)
+                Dim s As String = v & ""
+                If s.IndexOfAny(("," & Chr(34) & vbCrLf).ToCharArray) < 0 Then Return s
+                Return Chr(34) & Replace(s, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+            End Function
         Using sfd As New SaveFileDialog With {.Filter = "CSV (Excel) (*.csv)|*.csv", .DefaultExt = "csv", .FileName = Trim(vochtype.Text) & Trim(vochno.Text) & ".csv"}
             If sfd.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
             Dim sb As New System.Text.StringBuilder
