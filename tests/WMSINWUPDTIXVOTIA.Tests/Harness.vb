@@ -35,6 +35,11 @@ Public Module Harness
         Return frm
     End Function
 
+    ''' <summary>Opens stored note 00000001 of branch 1, lines ITM001 x 5 in store 1 and ITM002 x 4 in store 2, as a linked note.</summary>
+    Public Function OpenStoredNote() As WMSINWUpdt
+        Return OpenForm(NoteSql("00000001", "curdate()", "1,ITM001,5", "2,ITM002,4"), args:={"1", "00000001"})
+    End Function
+
     ''' <summary>SQL for a stored note of branch 1 with its lines: each line is "store,item,qty".</summary>
     Public Function NoteSql(ByVal sNo As String, ByVal sDate As String, ByVal ParamArray aLines() As String) As String
         Dim s As String = "insert into glmast (brancode,vochtype,vochno,vochdate,trantype,corrcode,remarks,stocktypecode,refno,refbrancode,transcode,iscancel) values " &

@@ -97,7 +97,7 @@ Public Class NoteTests
 
     <Fact>
     Public Sub Edit_SavesHeaderAndExactlyTheGridLines()
-        Using frm As WMSINWUpdt = OpenForm(NoteSql("00000001", "curdate()", "1,ITM001,5", "2,ITM002,4"), args:={"1", "00000001"}), dlg As New Dialogs()
+        Using frm As WMSINWUpdt = OpenStoredNote(), dlg As New Dialogs()
             frm.cmdEdt.PerformClick()
             Assert.Equal("1 ITM001 Steel Bolts M8", frm.locacode.Text & " " & frm.itemcode.Text & " " & frm.itemdesc.Text)
             frm.remarks.Text = "changed"
@@ -122,7 +122,7 @@ Public Class NoteTests
 
     <Fact>
     Public Sub Revert_ShowsTheStoredNoteAgain()
-        Using frm As WMSINWUpdt = OpenForm(NoteSql("00000001", "curdate()", "1,ITM001,5", "2,ITM002,4"), args:={"1", "00000001"})
+        Using frm As WMSINWUpdt = OpenStoredNote()
             frm.cmdEdt.PerformClick()
             frm.remarks.Text = "changed"
             frm.BDel.PerformClick()

@@ -43,7 +43,7 @@ Public Class PickPrintTests
 
     <Fact>
     Public Sub Print_BuildsTheReportOrSaysNoData()
-        Using frm As WMSINWUpdt = OpenForm(NoteSql("00000001", "curdate()", "1,ITM001,5", "2,ITM002,4"), args:={"1", "00000001"}), dlg As New Dialogs()
+        Using frm As WMSINWUpdt = OpenStoredNote(), dlg As New Dialogs()
             frm.cmdPrnt.PerformClick()
             Assert.Equal({"Report"}, dlg.Seen.ToArray)
             For Each sPart As String In {"TEST CO PRINT", "INW - 00000001", Format(Today, "dd-MMM-yyyy"), ">PURCHASES<", "GRN Number :", "1-INV-1", ">V001<", ">Acme Supplies<",
@@ -81,7 +81,7 @@ Public Class PickPrintTests
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath, "wmsinw-export-" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(sDir)
         Dim sFile As String = IO.Path.Combine(sDir, "lines.csv")
-        Using frm As WMSINWUpdt = OpenForm(NoteSql("00000001", "curdate()", "1,ITM001,5", "2,ITM002,4"), args:={"1", "00000001"}), dlg As New Dialogs(Nothing, sFile)
+        Using frm As WMSINWUpdt = OpenStoredNote(), dlg As New Dialogs(Nothing, sFile)
             frm.CompanyProfileToolStripMenuItem.PerformClick()
             Assert.Empty(IO.Directory.GetFiles(sDir))
             frm.CompanyProfileToolStripMenuItem.PerformClick()
