@@ -1,5 +1,5 @@
 -- Tables of the suite that the Stock Inward screen reads and writes, for MariaDB.
--- Date-time stamps are text: the screen writes them as 'yyyy/MM/dd hh:mm' or ''.
+-- Date-time stamps are text: the screen writes them as 'yyyy/MM/dd HH:mm' or ''.
 -- adsetup.postdate is text in the sDtQuery form (yyyy-MM-dd), because cmdDel compares it as text.
 -- adbranches.brancode and icstocktypes.stocktypecode are DOUBLE: the form selects them in its
 -- lists by Val(), a Double, and Mono's ComboBox matches SelectedValue by type as well as value.

@@ -27,12 +27,18 @@ Public Module DBFunctions
         Return dt.Rows(0)(0).ToString
     End Function
 
-    ''' <summary>Runs the statement; "" on success, else the server's message.</summary>
-    Public Function exec_sql(ByVal sCompType As String, ByVal sConnStr As String, ByVal sQuery As String) As String
+    ''' <summary>Runs the statements as one transaction, all or none; "" on success, else the server's message.</summary>
+    Public Function exec_sql(ByVal sCompType As String, ByVal sConnStr As String, ByVal sQuery As String, ByVal ParamArray aParams() As MySqlParameter) As String
         Try
             Using cn As New MySqlConnection(sConnStr), cmd As New MySqlCommand(sQuery, cn)
                 cn.Open()
-                cmd.ExecuteNonQuery()
+                cmd.Parameters.AddRange(aParams)
+                ' Disposing a transaction that a failing statement left uncommitted rolls it back.
+                Using tr As MySqlTransaction = cn.BeginTransaction()
+                    cmd.Transaction = tr
+                    cmd.ExecuteNonQuery()
+                    tr.Commit()
+                End Using
             End Using
             Return ""
         Catch ex As Exception

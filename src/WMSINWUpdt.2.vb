@@ -147,16 +147,14 @@ Partial Public Class WMSINWUpdt
                 mErrMessage = ""
                 mQuery = "Update wmstran" & sYearTag & " set "
                 mQuery &= "iscancel=1 "
+                mQuery &= "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & "; "
+                ' Lines and header are cancelled in one transaction, so neither stays cancelled alone.
+                mQuery &= "Update glmast" & sYearTag & " set "
+                mQuery &= "iscancel=1,"
+                mQuery &= "cancuser='" & Replace(sUserId, "'", "''") & "',"
+                mQuery &= "cancdttm='" & Format(Now(), "yyyy/MM/dd HH:mm") & "' "
                 mQuery &= "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
                 mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
-                If Len(Trim(mErrMessage)) <= 0 Then
-                    mQuery = "Update glmast" & sYearTag & " set "
-                    mQuery &= "iscancel=1,"
-                    mQuery &= "cancuser='" & Replace(sUserId, "'", "''") & "',"
-                    mQuery &= "cancdttm='" & Format(Now(), "yyyy/MM/dd HH:mm") & "' "
-                    mQuery &= "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
-                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
-                End If
                 If Len(Trim(mErrMessage)) > 0 Then
                     misErrors += 1
                     txtMessage.Text = mErrMessage

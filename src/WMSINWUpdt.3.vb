@@ -71,7 +71,7 @@ Partial Public Class WMSINWUpdt
             mQuery = "Insert Into glmast" & sYearTag & "(brancode,vochtype,vochno,iscancel,cancuser,cancdttm,entruser,entrdttm) "
             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "',"
             mQuery = mQuery & "'" & vochno.Text & "',"
-            mQuery = mQuery & "0,'','','" & sUserId & "','" & Format(Now, "yyyy/MM/dd hh:mm") & "'"
+            mQuery = mQuery & "0,'','','" & sUserId & "','" & Format(Now, "yyyy/MM/dd HH:mm") & "'"
             mQuery = mQuery + ")"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) <= 0 Then
@@ -85,29 +85,30 @@ Partial Public Class WMSINWUpdt
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "Update glmast" & sYearTag & " Set "
             mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
-            mQuery = mQuery & "trantype='" & trantype.Text & "',"
-            mQuery = mQuery & "corrcode='" & corrcode.Text & "',"
-            mQuery = mQuery & "corrdesc='" & corrdesc.Text & "',"
-            mQuery = mQuery & "prtyname='" & corrdesc.Text & "',"
-            mQuery = mQuery & "remarks='" & Replace(remarks.Text, "'", "") & "',"
+            mQuery = mQuery & "trantype=@trantype,"
+            mQuery = mQuery & "corrcode=@corrcode,"
+            mQuery = mQuery & "corrdesc=@corrdesc,"
+            mQuery = mQuery & "prtyname=@corrdesc,"
+            mQuery = mQuery & "remarks=@remarks,"
             If IsDBNull(stocktypedesc.SelectedValue) Then
                 mQuery = mQuery & "stocktypecode=1,"
             Else
                 mQuery = mQuery & "stocktypecode=" & Val(stocktypedesc.SelectedValue) & ","
             End If
-            mQuery = mQuery & "refno='" & Replace(refno.Text, "'", "") & "',"
+            mQuery = mQuery & "refno=@refno,"
             mQuery = mQuery & "refdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
             mQuery = mQuery & "refbrancode=" & Val(refbrancode.SelectedValue) & ","
-            mQuery = mQuery & "transcode='" & transcode.Text & "',"
-            mQuery = mQuery & "vehicleno='" & vehicleno.Text & "',"
-            mQuery = mQuery & "transcontact='" & transcontact.Text & "',"
-            mQuery = mQuery & "fromlocation='" & fromlocation.Text & "',"
-            mQuery = mQuery & "tolocation='" & tolocation.Text & "',"
+            mQuery = mQuery & "transcode=@transcode,"
+            mQuery = mQuery & "vehicleno=@vehicleno,"
+            mQuery = mQuery & "transcontact=@transcontact,"
+            mQuery = mQuery & "fromlocation=@fromlocation,"
+            mQuery = mQuery & "tolocation=@tolocation,"
             mQuery = mQuery & "iscancel=0,cancuser='',cancdttm='',"
             mQuery = mQuery & "updtuser='" & sUserId & "',"
-            mQuery = mQuery & "updtdttm='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
+            mQuery = mQuery & "updtdttm='" & Format(Now, "yyyy/MM/dd HH:mm") & "' "
             mQuery = mQuery & "where vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' and brancode=" & Val(brancode.Text) & " "
-            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, New MySqlParameter("@trantype", trantype.Text), New MySqlParameter("@corrcode", corrcode.Text), New MySqlParameter("@corrdesc", corrdesc.Text), New MySqlParameter("@remarks", Replace(remarks.Text, "'", "")), New MySqlParameter("@refno", Replace(refno.Text, "'", "")),
+                New MySqlParameter("@transcode", transcode.Text), New MySqlParameter("@vehicleno", vehicleno.Text), New MySqlParameter("@transcontact", transcontact.Text), New MySqlParameter("@fromlocation", fromlocation.Text), New MySqlParameter("@tolocation", tolocation.Text))
         End If
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "update wmstran" & sYearTag & " set iscancel=1 Where vochtype='" & vochtype.Text & "' and vochno='" & vochno.Text & "' and brancode=" & Val(brancode.Text) & " "
@@ -157,13 +158,13 @@ Partial Public Class WMSINWUpdt
                     If IsDBNull(DataGridView1.Rows(m).Cells("itemcode").Value) Then
                         mQuery = mQuery & "itemcode='',"
                     Else
-                        mQuery = mQuery & "itemcode='" & Trim(DataGridView1.Rows(m).Cells("itemcode").Value) & "',"
+                        mQuery = mQuery & "itemcode=@itemcode,"
                     End If
 
                     If IsDBNull(DataGridView1.Rows(m).Cells("itemdesc").Value) Then
                         mQuery = mQuery & "itemdesc='',"
                     Else
-                        mQuery = mQuery & "itemdesc='" & Trim(DataGridView1.Rows(m).Cells("itemdesc").Value) & "',"
+                        mQuery = mQuery & "itemdesc=@itemdesc,"
                     End If
 
                     If IsDBNull(DataGridView1.Rows(m).Cells("qty").Value) Then
@@ -189,7 +190,7 @@ Partial Public Class WMSINWUpdt
                     mQuery = mQuery & "where brancode=" & Val(brancode.Text) & " and vochtype='" & Trim(vochtype.Text) & "' "
                     mQuery = mQuery & "and vochno='" & Trim(vochno.Text) & "' "
                     mQuery = mQuery & "and tranno=" & mtranno & " "
-                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                    mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, New MySqlParameter("@itemcode", Trim(DataGridView1.Rows(m).Cells("itemcode").Value & "")), New MySqlParameter("@itemdesc", Trim(DataGridView1.Rows(m).Cells("itemdesc").Value & "")))
                     If Len(Trim(mErrMessage)) > 0 Then
                         Exit For
                     End If
@@ -262,13 +263,13 @@ Partial Public Class WMSINWUpdt
         Dim mu1tab As DataTable
         mQuery = "select max(vochno) as vochno From glmast" & sYearTag & " "
         mQuery = mQuery & "Where vochtype='" & vochtype.Text & "' "
-        mQuery = mQuery & "and vochno<'" & vochno.Text & "' and brancode=" & Val(brancode.Text) & " "
+        mQuery = mQuery & "and vochno<@vochno and brancode=" & Val(brancode.Text) & " "
         If Not (sReportLimitDays = 0) Then
             Dim mstartdate As Date
             mstartdate = Now.AddDays(-sReportLimitDays)
             mQuery = mQuery & "and vochdate>='" & Format(mstartdate, sDtQuery) & "' "
         End If
-        mu1tab = getdata(dsnCompType, dsnCompStr, mQuery)
+        mu1tab = getdata(dsnCompType, dsnCompStr, mQuery, New MySqlParameter("@vochno", vochno.Text))
         If mu1tab.Rows.Count <= 0 Then
             Exit Sub
         Else
@@ -287,13 +288,13 @@ Partial Public Class WMSINWUpdt
         Dim mu1tab As DataTable
         mQuery = "select min(vochno) as vochno From glmast" & sYearTag & " "
         mQuery = mQuery & "Where vochtype='" & vochtype.Text & "' "
-        mQuery = mQuery & "and vochno>'" & vochno.Text & "' and brancode=" & Val(brancode.Text) & " "
+        mQuery = mQuery & "and vochno>@vochno and brancode=" & Val(brancode.Text) & " "
         If Not (sReportLimitDays = 0) Then
             Dim mstartdate As Date
             mstartdate = Now.AddDays(-sReportLimitDays)
             mQuery = mQuery & "and vochdate>='" & Format(mstartdate, sDtQuery) & "' "
         End If
-        mu1tab = getdata(dsnCompType, dsnCompStr, mQuery)
+        mu1tab = getdata(dsnCompType, dsnCompStr, mQuery, New MySqlParameter("@vochno", vochno.Text))
         If mu1tab.Rows.Count <= 0 Then
             Exit Sub
         Else

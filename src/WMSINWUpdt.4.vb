@@ -20,10 +20,10 @@ Partial Public Class WMSINWUpdt
             If mySqlDR.Rows.Count >= 1 Then
                 ' A null description shows as empty text.
                 corrdesc.Text = IIf(IsDBNull(mySqlDR.Rows(0)("acctdesc")), "", mySqlDR.Rows(0)("acctdesc"))
+            ElseIf AddMode >= 1 Then
+                MsgBox("Invalid Code, Please re-enter correct one!")
+                corrcode.Focus()
             End If
-        ElseIf Len(Trim(corrcode.Text)) <> 0 And AddMode >= 1 Then
-            MsgBox("Invalid Code, Please re-enter correct one!")
-            corrcode.Focus()
         End If
     End Sub
     Private Sub BAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BAdd.Click

@@ -240,6 +240,8 @@ Partial Public Class WMSINWUpdt
                     ' This looks up by reference code instead of item code. The matching item's
                     ' code replaces whatever itemcode the row held.
                     mQuery = mQuery & "and a.refitemcode='" & Replace(Replace(DataGridView1.CurrentRow.Cells("refitemcode").Value & "", "\", "\\"), "'", "''") & "' "
+                    ' A blank reference code, as a cancelled lookup leaves, matches no item.
+                    mQuery = mQuery & "and a.refitemcode<>'' "
 
                     mdt6 = getdata(dsnCompType, dsnCompStr, mQuery)
                     TxtMessage.Text = " "
@@ -283,6 +285,8 @@ Partial Public Class WMSINWUpdt
                     mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) "
                     mQuery = mQuery & "and (a.inactive is null or a.inactive<=0) "
                     mQuery = mQuery & "and a.refitemcode='" & Replace(Replace(DataGridView1.CurrentRow.Cells("refitemcode").Value & "", "\", "\\"), "'", "''") & "' "
+                    ' A blank reference code, as a cancelled lookup leaves, matches no item.
+                    mQuery = mQuery & "and a.refitemcode<>'' "
 
                     mdt7 = getdata(dsnCompType, dsnCompStr, mQuery)
                     TxtMessage.Text = " "

@@ -115,7 +115,7 @@ Partial Public Class WMSINWUpdt
 
             If xRes = vbYes Then
                 mQuery = "select a.* "
-                mQuery = mQuery & "from glmast a "
+                mQuery = mQuery & "from glmast" & sYearTag & " a "
                 mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) "
                 mQuery = mQuery & "and a.brancode=" & Val(refbrancode.SelectedValue) & " "
                 ' Single quotes are doubled so a reference containing an apostrophe still forms a
@@ -177,7 +177,7 @@ Partial Public Class WMSINWUpdt
 
             If xRes = vbYes Then
                 mQuery = "select a.* "
-                mQuery = mQuery & "from glmast a "
+                mQuery = mQuery & "from glmast" & sYearTag & " a "
                 mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) "
                 mQuery = mQuery & "and a.brancode=" & Val(refbrancode.SelectedValue) & " "
                 mQuery = mQuery & "and a.vochtype='" & "SRT" & "' and a.vochno='" & Replace(Trim(refno.Text), "'", "''") & "' "

@@ -19,11 +19,11 @@ Partial Public Class WMSINWUpdt
       If dt.Rows.Count >= 1 Then
         ' Only the first matching row is used.
         transname.Text = IIf(IsDBNull(dt.Rows(0)("acctdesc")) = True, "", dt.Rows(0)("acctdesc"))
+      ElseIf AddMode >= 1 Then
+        MsgBox("Invalid Code, Please re-enter Transporter one!")
+        transcode.Focus()
       End If
 
-    ElseIf Len(Trim(transcode.Text)) <> 0 And AddMode >= 1 Then
-      MsgBox("Invalid Code, Please re-enter Transporter one!")
-      transcode.Focus()
     Else
       Exit Sub
     End If

@@ -175,7 +175,7 @@ Partial Public Class WMSINWUpdt
             If Len(Trim(vochno.Text)) <> 0 Then
 
                 mQuery = "select a.* "
-                mQuery = mQuery & "from glmast a "
+                mQuery = mQuery & "from glmast" & sYearTag & " a "
                 mQuery = mQuery & "where "
                 mQuery = mQuery & "a.brancode=" & Val(brancode.Text) & " "
                 mQuery = mQuery & "and a.vochtype='" & MySqlHelper.EscapeString(Trim(vochtype.Text)) & "' and a.vochno='" & MySqlHelper.EscapeString(Trim(vochno.Text)) & "' "
@@ -229,7 +229,7 @@ Partial Public Class WMSINWUpdt
                 If Len(Trim(vochno.Text)) <> 0 Then
 
                     mQuery = "select a.* "
-                    mQuery = mQuery & "from glmast a "
+                    mQuery = mQuery & "from glmast" & sYearTag & " a "
                     mQuery = mQuery & "where a.brancode=" & Val(brancode.Text) & " "
                     mQuery = mQuery & "and a.vochtype='" & MySqlHelper.EscapeString(Trim(vochtype.Text)) & "' and a.vochno='" & MySqlHelper.EscapeString(Trim(vochno.Text)) & "' "
                     mQuery = mQuery & "order by a.brancode,a.vochtype,a.vochno "
@@ -237,7 +237,7 @@ Partial Public Class WMSINWUpdt
 
                     If (mmRs.Rows.Count >= 1) Then
                         ' The cancelled marker shows only for iscancel > 0. Null or zero hides it.
-                        isCancel.Visible = IIf(IsDBNull(mmRs.Rows(0).Item("iscancel")), False, IIf(mmRs.Rows(0).Item("iscancel") <= 0, False, True))
+                        isCancel.Visible = If(IsDBNull(mmRs.Rows(0).Item("iscancel")), False, If(mmRs.Rows(0).Item("iscancel") <= 0, False, True))
 
                         vochno.Text = IIf(IsDBNull(mmRs.Rows(0).Item("vochno")), "", mmRs.Rows(0).Item("vochno"))
                         vochdate.Value = Format(mmRs.Rows(0).Item("vochdate"), sDTDefaultFMT).ToString

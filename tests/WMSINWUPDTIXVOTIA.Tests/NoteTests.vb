@@ -62,6 +62,34 @@ Public Class NoteTests
     End Sub
 
     <Fact>
+    Public Sub NewNote_RefusesUnknownCodesAndStoresQuotesAndTheHour()
+        Using frm As WMSINWUpdt = OpenForm("insert into icitems (itemcode,refitemcode,itemdesc) values ('ITM004','R-400','Men''s Boots');"), dlg As New Dialogs()
+            frm.cmdNew.PerformClick()
+            ' Each unknown code is refused and takes the focus back until it is corrected.
+            frm.corrcode.Text = "V999"
+            Raise(frm.corrcode, "OnLostFocus", EventArgs.Empty)
+            frm.corrcode.Text = "V001"
+            frm.transcode.Text = "X9"
+            Raise(frm.transcode, "OnLostFocus", EventArgs.Empty)
+            Assert.Equal({"Invalid Code, Please re-enter correct one!", "Invalid Code, Please re-enter Transporter one!"}, dlg.Seen.ToArray)
+            frm.transcode.Text = "T001"
+            frm.vehicleno.Text = "KA'01"
+            frm.fromlocation.Text = "St. John's Wharf"
+            frm.BAdd.PerformClick()
+            TypeCell(frm.DataGridView1, 0, "itemcode", "ITM004")
+            TypeCell(frm.DataGridView1, 0, "qty", "2")
+            frm.cmdSav.PerformClick()
+            Assert.Equal(2, dlg.Seen.Count)
+            Dim head As DataRow = Query("select * from glmast where vochtype='INW' and vochno='00000001'").Rows(0)
+            Assert.Equal("KA'01|St. John's Wharf", head("vehicleno") & "|" & head("fromlocation"))
+            Assert.Equal("Men's Boots", Query("select itemdesc from wmstran where vochno='00000001'").Rows(0)(0))
+            For Each sStamp As String In {head("entrdttm"), head("updtdttm")}
+                Assert.InRange((Date.ParseExact(sStamp, "yyyy/MM/dd HH:mm", Nothing) - Now).TotalMinutes, -2, 1)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Save_RefusesIncompleteNotes()
         Using frm As WMSINWUpdt = OpenForm(), dlg As New Dialogs()
             frm.cmdNew.PerformClick()
@@ -138,10 +166,17 @@ Public Class NoteTests
     <Fact>
     Public Sub Delete_CancelsOnlyOutsideThePostedPeriod()
         Dim sSql As String = NoteSql("00000001", "curdate()", "1,ITM001,5", "2,ITM002,4") & NoteSql("00000002", "curdate() - interval 4 month", "1,ITM001,1")
-        Using frm As WMSINWUpdt = OpenForm(sSql, args:={"1", "00000002"}), dlg As New Dialogs(DialogResult.OK, "00000001", DialogResult.Yes, DialogResult.OK, "00000001")
+        Using frm As WMSINWUpdt = OpenForm(sSql, args:={"1", "00000002"}), dlg As New Dialogs(DialogResult.OK, "00000001", DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.OK, "00000001")
             frm.cmdDel.PerformClick()
             Assert.Equal(0, Query("select * from glmast where iscancel=1").Rows.Count)
             frm.cmdFind.PerformClick()
+            ' A user name too long for cancuser fails the header's update: the lines stay as they were.
+            sUserId = "STORES.SUPERVISOR.NORTH"
+            frm.cmdDel.PerformClick()
+            Assert.StartsWith("Deletion Failed", dlg.Seen(3))
+            Assert.Equal(0, Query("select * from wmstran where iscancel=1").Rows.Count)
+            dlg.Seen.RemoveRange(2, 2)
+            sUserId = "TESTER"
             frm.cmdDel.PerformClick()
             Assert.Equal({"Cannot delete transactions in Posted Period", "Help - vochno", "Are You Sure, Cancel this document ?", "Document Deletion/Cancelled Seccessfully!"}, dlg.Seen.ToArray)
             Assert.Equal("", frm.vochno.Text)
@@ -175,6 +210,9 @@ Public Class NoteTests
             Assert.Equal("Acme Supplies", frm.corrdesc.Text)
             frm.cmdNext.PerformClick()
             Assert.Equal("00000003", frm.vochno.Text)
+            frm.vochno.Text = "00000002'"
+            frm.cmdPrev.PerformClick()
+            Assert.Equal("00000002", frm.vochno.Text)
         End Using
     End Sub
 
@@ -187,6 +225,11 @@ Public Class NoteTests
             Assert.Equal("Good Stock", frm.stocktypedesc.Text)
             Assert.Equal("GRN Number", frm.txtrefno.Text)
             Assert.Equal(1, frm.DataGridView1.Rows.Count)
+        End Using
+        Using frm As WMSINWUpdt = OpenForm(NoteSql("00000007", "curdate()", "1,ITM001,5") & "update glmast set iscancel=null;", args:={"1", "00000007"})
+            Assert.Equal("Acme Supplies", frm.corrdesc.Text)
+            Assert.False(frm.isCancel.Visible)
+            Assert.True(frm.cmdEdt.Enabled)
         End Using
     End Sub
 

@@ -42,6 +42,25 @@ Public Class PickPrintTests
     End Sub
 
     <Fact>
+    Public Sub YearTag_PickAndSaveUseTheYearsTables()
+        Dim sSql As String = ""
+        For Each sTable As String In {"glmast", "wmstran", "ictran", "icitems", "glaccts"}
+            sSql &= "create table " & sTable & "26 like " & sTable & "; insert into " & sTable & "26 select * from " & sTable & ";"
+        Next
+        Using frm As WMSINWUpdt = OpenForm(sSql & "delete from glmast;"), dlg As New Dialogs(DialogResult.Yes)
+            sYearTag = "26"
+            frm.cmdNew.PerformClick()
+            frm.trantype.Text = "PURCHASES"
+            frm.refno.Text = "P0001"
+            frm.cmdPick.PerformClick()
+            Assert.Equal("V001 Acme Supplies", frm.corrcode.Text & " " & frm.corrdesc.Text)
+            frm.cmdSav.PerformClick()
+            Assert.Equal("00000001 V001 Acme Supplies", frm.vochno.Text & " " & frm.corrcode.Text & " " & frm.corrdesc.Text)
+            Assert.Equal(2, frm.DataGridView1.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Print_BuildsTheReportOrSaysNoData()
         Using frm As WMSINWUpdt = OpenStoredNote(), dlg As New Dialogs()
             frm.cmdPrnt.PerformClick()

@@ -31,7 +31,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub RefItemBase_LinesAreKeyedByRefCode()
-        Using frm As WMSINWUpdt = OpenForm(sItemBase:="REFITEMCODE")
+        Using frm As WMSINWUpdt = OpenForm("insert into icitems (itemcode,refitemcode,itemdesc) values ('ITM004','','Loose Washers');", sItemBase:="REFITEMCODE"), dlg As New Dialogs()
             Dim grid As DataGridView = frm.DataGridView1
             frm.cmdNew.PerformClick()
             frm.BAdd.PerformClick()
@@ -42,6 +42,10 @@ Public Class RuleTests
             TypeCell(grid, 0, "refitemcode", "R-999")
             Assert.Equal("", grid.Rows(0).Cells("itemcode").Value)
             Assert.Equal("Invalid Code, please enter a valid one!", frm.txtMessage.Text)
+            ' A cancelled lookup leaves a blank reference code, which picks no item that has none.
+            ClickCell(grid, 0, "h_refitemcode")
+            Assert.Equal({"Help - refitemcode"}, dlg.Seen.ToArray)
+            Assert.Equal("", grid.Rows(0).Cells("itemcode").Value)
         End Using
     End Sub
 
