@@ -12,10 +12,10 @@ Partial Public Class WMSINWUpdt
         corrdesc.Text = ""
         Dim mySqlDR As DataTable
         If Len(Trim(corrcode.Text)) Then
-            ' Doubling each apostrophe keeps a typed quote inside the SQL literal. A non-numeric
-            ' branch value gives Val 0.
-            mQuery = "Select * from glaccts" & sYearTag & " where brancode=" & Val(refbrancode.SelectedValue) & " and acctcode='" & Replace(corrcode.Text, "'", "''") & "' "
-            mySqlDR = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery)
+            ' The typed code goes as a parameter, so a quote or backslash in it stays part of the code. A
+            ' non-numeric branch value gives Val 0.
+            mQuery = "Select * from glaccts" & sYearTag & " where brancode=" & Val(refbrancode.SelectedValue) & " and acctcode=@acctcode "
+            mySqlDR = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery, New MySqlParameter("@acctcode", corrcode.Text))
             ' If several accounts match, only the first row's description is used.
             If mySqlDR.Rows.Count >= 1 Then
                 ' A null description shows as empty text.

@@ -63,12 +63,16 @@ Public Class NoteTests
 
     <Fact>
     Public Sub NewNote_RefusesUnknownCodesAndStoresQuotesAndTheHour()
-        Using frm As WMSINWUpdt = OpenForm("insert into icitems (itemcode,refitemcode,itemdesc) values ('ITM004','R-400','Men''s Boots');"), dlg As New Dialogs()
+        Using frm As WMSINWUpdt = OpenForm("insert into icitems (itemcode,refitemcode,itemdesc) values ('ITM004','R-400','Men''s Boots'); insert into glaccts (brancode,acctcode,acctdesc) values (1,'V\\9','Back Slash Co');"), dlg As New Dialogs()
             frm.cmdNew.PerformClick()
+            frm.corrcode.Text = "V\9"
+            Raise(frm.corrcode, "OnLostFocus", EventArgs.Empty)
+            Dim sBackSlashDesc As String = frm.corrdesc.Text
             ' Each unknown code is refused and takes the focus back until it is corrected.
             frm.corrcode.Text = "V999"
             Raise(frm.corrcode, "OnLostFocus", EventArgs.Empty)
             frm.corrcode.Text = "V001"
+            Assert.Equal("Back Slash Co", sBackSlashDesc)
             frm.transcode.Text = "X9"
             Raise(frm.transcode, "OnLostFocus", EventArgs.Empty)
             Assert.Equal({"Invalid Code, Please re-enter correct one!", "Invalid Code, Please re-enter Transporter one!"}, dlg.Seen.ToArray)
