@@ -369,7 +369,7 @@ Partial Public Class WMSINWUpdt
 
     End Sub
 
-    Private Sub POUpdtPUR_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub WMSINWUpdt_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
 
@@ -378,7 +378,7 @@ Partial Public Class WMSINWUpdt
     End Sub
 
 
-    Private Sub CompanyProfileToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+    Private Sub ExportToExcelToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExportToExcelToolStripMenuItem.Click
         ' Export to Excel: the grid's text columns and lines as CSV, which Excel opens.
         Dim aCols As List(Of DataGridViewTextBoxColumn) = DataGridView1.Columns.OfType(Of DataGridViewTextBoxColumn).ToList
         Dim CsvField As Func(Of Object, String) =

@@ -30,14 +30,14 @@ Partial Public Class WMSINWUpdt
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
         Dim mKeyCode As Keys = msg.WParam.ToInt32()
-        Dim bGetControl As String
+        Dim sControlType As String
         Dim wasHandled As Boolean
         Select Case mKeyCode
             Case Keys.Enter
                 ' Only exact type names match, so a subclass such as MaskedTextBox falls to Case
                 ' Else and gets default Enter handling.
-                bGetControl = Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
-                Select Case bGetControl
+                sControlType = Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case sControlType
                     Case ("NumericUpDown").ToUpper
                         SendKeys.Send("{tab}")
                         wasHandled = True
@@ -71,7 +71,7 @@ Partial Public Class WMSINWUpdt
         End Select
         Return wasHandled
     End Function
-    Private Sub POUpdtPUR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub WMSINWUpdt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim mmRs As DataTable
         Dim DLLname As String
         Dim sVersion As String = ""

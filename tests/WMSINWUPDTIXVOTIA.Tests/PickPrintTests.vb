@@ -101,9 +101,9 @@ Public Class PickPrintTests
         IO.Directory.CreateDirectory(sDir)
         Dim sFile As String = IO.Path.Combine(sDir, "lines.csv")
         Using frm As WMSINWUpdt = OpenStoredNote(), dlg As New Dialogs(Nothing, sFile)
-            frm.CompanyProfileToolStripMenuItem.PerformClick()
+            frm.ExportToExcelToolStripMenuItem.PerformClick()
             Assert.Empty(IO.Directory.GetFiles(sDir))
-            frm.CompanyProfileToolStripMenuItem.PerformClick()
+            frm.ExportToExcelToolStripMenuItem.PerformClick()
             Assert.Equal({"#.,Store,ItemCode,Ref ItemCode,Description,Pieces", "1,1,ITM001,R-100,Steel Bolts M8,5.0000", "2,2,ITM002,R-200,Copper Wire 2mm,4.0000"}, IO.File.ReadAllLines(sFile))
         End Using
         IO.Directory.Delete(sDir, True)
