@@ -22,7 +22,7 @@ Partial Public Class WMSINWUpdt
         ' VariantType.Null is 1, so this holds for every mode except VariantType.Empty (0) or
         ' below. The grid must also be editable and have at least one row.
         If Me.AddMode >= VariantType.Null And DataGridView1.ReadOnly = False And DataGridView1.RowCount > 0 Then
-            TxtMessage.Text = " "
+            txtMessage.Text = " "
             ' Column names are upper-cased before comparing, so the match does not depend on how
             ' the column name is cased.
             If MIs_HelpKey = True Then
@@ -82,12 +82,12 @@ Partial Public Class WMSINWUpdt
 
                     mDt1 = getdata(dsnCompType, dsnCompStr, mQuery)
 
-                    TxtMessage.Text = " "
+                    txtMessage.Text = " "
                     ' A blank cell raises no message, so an empty code passes silently. Only a
                     ' non-blank code with no matching row is reported.
                     If mDt1.Rows.Count <= 0 Then
                         If Len(Trim(DataGridView1.CurrentRow.Cells("locacode").Value)) > 0 Then
-                            TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                            txtMessage.Text = "Invalid Code, please enter a valid one!"
                             .CurrentCell.Selected = True
                             Beep()
                         End If
@@ -96,7 +96,7 @@ Partial Public Class WMSINWUpdt
                             ' A row matched but its code is null. This is flagged only when the
                             ' cell is non-blank and the row is not the grid's last row.
                             If Len(Trim(DataGridView1.CurrentRow.Cells("locacode").Value)) > 0 And M_RowIndex <> .Rows.Count - 1 Then
-                                TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                                txtMessage.Text = "Invalid Code, please enter a valid one!"
                                 .CurrentCell.Selected = True
                                 Beep()
                             End If
@@ -116,17 +116,17 @@ Partial Public Class WMSINWUpdt
                     mQuery = mQuery & "and (inactive is null or inactive<=0) "
                     mQuery = mQuery & "and locacode=" & Val(DataGridView1.CurrentRow.Cells("locacode").Value) & " "
                     mDt2 = getdata(dsnCompType, dsnCompStr, mQuery)
-                    TxtMessage.Text = " "
+                    txtMessage.Text = " "
                     If mDt2.Rows.Count <= 0 Then
                         If Len(Trim(DataGridView1.CurrentRow.Cells("locacode").Value)) > 0 Then
-                            TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                            txtMessage.Text = "Invalid Code, please enter a valid one!"
                             .CurrentCell.Selected = True
                             Beep()
                         End If
                     Else
                         If IsDBNull(mDt2.Rows(0)("locacode")) Then
                             If Len(Trim(DataGridView1.CurrentRow.Cells("locacode").Value)) > 0 And M_RowIndex <> .Rows.Count - 1 Then
-                                TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                                txtMessage.Text = "Invalid Code, please enter a valid one!"
                                 .CurrentCell.Selected = True
                                 Beep()
                             End If
@@ -149,21 +149,21 @@ Partial Public Class WMSINWUpdt
                     mQuery = mQuery & "and a.itemcode='" & Replace(Replace(DataGridView1.CurrentRow.Cells("itemcode").Value & "", "\", "\\"), "'", "''") & "' "
 
                     mDt3 = getdata(dsnCompType, dsnCompStr, mQuery)
-                    TxtMessage.Text = " "
+                    txtMessage.Text = " "
                     ' The description and reference code are cleared before the result is read, so
                     ' an unmatched code leaves no description from the previous item.
                     DataGridView1.CurrentRow.Cells("itemdesc").Value = " "
                     DataGridView1.CurrentRow.Cells("refitemcode").Value = ""
                     If mDt3.Rows.Count <= 0 Then
                         If Len(Trim(DataGridView1.CurrentRow.Cells("itemcode").Value)) > 0 Then
-                            TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                            txtMessage.Text = "Invalid Code, please enter a valid one!"
                             .CurrentCell.Selected = True
                             Beep()
                         End If
                     Else
                         If IsDBNull(mDt3.Rows(0)("itemcode")) Then
                             If Len(Trim(DataGridView1.CurrentRow.Cells("itemcode").Value)) > 0 And M_RowIndex <> .Rows.Count - 1 Then
-                                TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                                txtMessage.Text = "Invalid Code, please enter a valid one!"
                                 .CurrentCell.Selected = True
                                 Beep()
                             End If
@@ -197,19 +197,19 @@ Partial Public Class WMSINWUpdt
                     mQuery = mQuery & "and (a.inactive is null or a.inactive<=0) "
                     mQuery = mQuery & "and a.itemcode='" & Replace(Replace(DataGridView1.CurrentRow.Cells("itemcode").Value & "", "\", "\\"), "'", "''") & "' "
                     mDt4 = getdata(dsnCompType, dsnCompStr, mQuery)
-                    TxtMessage.Text = " "
+                    txtMessage.Text = " "
                     DataGridView1.CurrentRow.Cells("itemdesc").Value = " "
                     DataGridView1.CurrentRow.Cells("refitemcode").Value = ""
                     If mDt4.Rows.Count <= 0 Then
                         If Len(Trim(DataGridView1.CurrentRow.Cells("itemcode").Value)) > 0 Then
-                            TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                            txtMessage.Text = "Invalid Code, please enter a valid one!"
                             .CurrentCell.Selected = True
                             Beep()
                         End If
                     Else
                         If IsDBNull(mDt4.Rows(0)("itemcode")) Then
                             If Len(Trim(DataGridView1.CurrentRow.Cells("itemcode").Value)) > 0 And M_RowIndex <> .Rows.Count - 1 Then
-                                TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                                txtMessage.Text = "Invalid Code, please enter a valid one!"
                                 .CurrentCell.Selected = True
                                 Beep()
                             End If
@@ -244,21 +244,21 @@ Partial Public Class WMSINWUpdt
                     mQuery = mQuery & "and a.refitemcode<>'' "
 
                     mdt6 = getdata(dsnCompType, dsnCompStr, mQuery)
-                    TxtMessage.Text = " "
+                    txtMessage.Text = " "
                     DataGridView1.CurrentRow.Cells("itemdesc").Value = " "
                     ' The item code is blanked first. If the reference code does not match, the
                     ' row is left with no item code.
                     DataGridView1.CurrentRow.Cells("itemcode").Value = ""
                     If mdt6.Rows.Count <= 0 Then
                         If Len(Trim(DataGridView1.CurrentRow.Cells("refitemcode").Value)) > 0 Then
-                            TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                            txtMessage.Text = "Invalid Code, please enter a valid one!"
                             .CurrentCell.Selected = True
                             Beep()
                         End If
                     Else
                         If IsDBNull(mdt6.Rows(0)("refitemcode")) Then
                             If Len(Trim(DataGridView1.CurrentRow.Cells("refitemcode").Value)) > 0 And M_RowIndex <> .Rows.Count - 1 Then
-                                TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                                txtMessage.Text = "Invalid Code, please enter a valid one!"
                                 .CurrentCell.Selected = True
                                 Beep()
                             End If
@@ -289,19 +289,19 @@ Partial Public Class WMSINWUpdt
                     mQuery = mQuery & "and a.refitemcode<>'' "
 
                     mdt7 = getdata(dsnCompType, dsnCompStr, mQuery)
-                    TxtMessage.Text = " "
+                    txtMessage.Text = " "
                     DataGridView1.CurrentRow.Cells("itemdesc").Value = " "
                     DataGridView1.CurrentRow.Cells("itemcode").Value = ""
                     If mdt7.Rows.Count <= 0 Then
                         If Len(Trim(DataGridView1.CurrentRow.Cells("refitemcode").Value)) > 0 Then
-                            TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                            txtMessage.Text = "Invalid Code, please enter a valid one!"
                             .CurrentCell.Selected = True
                             Beep()
                         End If
                     Else
                         If IsDBNull(mdt7.Rows(0)("refitemcode")) Then
                             If Len(Trim(DataGridView1.CurrentRow.Cells("refitemcode").Value)) > 0 And M_RowIndex <> .Rows.Count - 1 Then
-                                TxtMessage.Text = "Invalid Code, please enter a valid one!"
+                                txtMessage.Text = "Invalid Code, please enter a valid one!"
                                 .CurrentCell.Selected = True
                                 Beep()
                             End If
@@ -324,7 +324,7 @@ Partial Public Class WMSINWUpdt
                     ' Val makes blank or non-numeric text 0, so only a value that parses as
                     ' negative is refused.
                     If Val(.CurrentRow.Cells("qty").Value) < 0 Then
-                        TxtMessage.Text = "Negative Quantity is not allowed!"
+                        txtMessage.Text = "Negative Quantity is not allowed!"
                         .CurrentCell.Selected = True
                         Beep()
                         ' Leaving here skips RefrTotal, so the quantity total keeps its previous

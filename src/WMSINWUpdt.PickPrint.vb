@@ -122,7 +122,7 @@ Partial Public Class WMSINWUpdt
                 ' valid literal. The branch goes through Val, so only a number reaches the query.
                 mQuery = mQuery & "and a.vochtype='" & "PUR" & "' and a.vochno='" & Replace(Trim(refno.Text), "'", "''") & "' "
                 mQuery = mQuery & "order by a.brancode,a.vochtype,a.vochno "
-                xDs1 = GetData(dsnCompType, dsnCompStr, mQuery)
+                xDs1 = getdata(dsnCompType, dsnCompStr, mQuery)
                 ' If no header matches, corrcode keeps whatever was typed or loaded before, and
                 ' the account name below is looked up for that code.
                 If xDs1.Rows.Count >= 1 Then
@@ -134,7 +134,7 @@ Partial Public Class WMSINWUpdt
                 ' The account name is looked up under the reference branch, the same branch the
                 ' voucher was read from.
                 mQuery = "Select acctdesc from glaccts" & sYearTag & " where brancode=" & Val(refbrancode.SelectedValue) & " and acctcode='" & Replace(corrcode.Text, "'", "''") & "' "
-                xDs = GetData(dsnCompType, dsnCompStr, mQuery)
+                xDs = getdata(dsnCompType, dsnCompStr, mQuery)
                 If xDs.Rows.Count >= 1 Then
                     corrdesc.Text = IIf(IsDBNull(xDs.Rows(0).Item("acctdesc")), "", xDs.Rows(0).Item("acctdesc"))
                 End If
@@ -149,7 +149,7 @@ Partial Public Class WMSINWUpdt
                 mQuery = mQuery & "and b.vochtype='" & "PUR" & "' and b.brancode=" & Val(refbrancode.SelectedValue) & " "
                 mQuery = mQuery & "and b.vochno='" & Replace(Trim(refno.Text), "'", "''") & "' "
                 mQuery = mQuery & "order by b.tranno "
-                xDs2 = GetData(dsnCompType, dsnCompStr, mQuery)
+                xDs2 = getdata(dsnCompType, dsnCompStr, mQuery)
                 For I = 0 To xDs2.Rows.Count - 1
                     ' Lines without an item code are skipped.
                     If IsDBNull(xDs2.Rows(I).Item("itemcode")) = False Then
@@ -182,13 +182,13 @@ Partial Public Class WMSINWUpdt
                 mQuery = mQuery & "and a.brancode=" & Val(refbrancode.SelectedValue) & " "
                 mQuery = mQuery & "and a.vochtype='" & "SRT" & "' and a.vochno='" & Replace(Trim(refno.Text), "'", "''") & "' "
                 mQuery = mQuery & "order by a.brancode,a.vochtype,a.vochno "
-                ds1 = GetData(dsnCompType, dsnCompStr, mQuery)
+                ds1 = getdata(dsnCompType, dsnCompStr, mQuery)
                 If ds1.Rows.Count >= 1 Then
                     corrcode.Text = IIf(IsDBNull(ds1.Rows(0).Item("corrcode")), "", ds1.Rows(0).Item("corrcode"))
                 End If
                 corrdesc.Text = ""
                 mQuery = "Select acctdesc from glaccts" & sYearTag & " where brancode=" & Val(refbrancode.SelectedValue) & " and acctcode='" & Replace(corrcode.Text, "'", "''") & "' "
-                ds = GetData(dsnCompType, dsnCompStr, mQuery)
+                ds = getdata(dsnCompType, dsnCompStr, mQuery)
                 If ds.Rows.Count >= 1 Then
                     corrdesc.Text = IIf(IsDBNull(ds.Rows(0).Item("acctdesc")), "", ds.Rows(0).Item("acctdesc"))
                 End If
@@ -201,7 +201,7 @@ Partial Public Class WMSINWUpdt
                 mQuery = mQuery & "and b.vochtype='" & "SRT" & "' and b.brancode=" & Val(refbrancode.SelectedValue) & " "
                 mQuery = mQuery & "and b.vochno='" & Replace(Trim(refno.Text), "'", "''") & "' "
                 mQuery = mQuery & "order by b.tranno "
-                ds2 = GetData(dsnCompType, dsnCompStr, mQuery)
+                ds2 = getdata(dsnCompType, dsnCompStr, mQuery)
                 For J = 0 To ds2.Rows.Count - 1
                     If IsDBNull(ds2.Rows(J).Item("itemcode")) = False Then
                         ReDim yRow(8)
@@ -252,7 +252,7 @@ Partial Public Class WMSINWUpdt
         mQuery = mQuery & "and a.vochtype='" & Replace(vochtype.Text, "'", "''") & "' "
         mQuery = mQuery & "and a.vochno='" & Replace(vochno.Text, "'", "''") & "' "
 
-        dt = GetData(dsnCompType, dsnCompStr, mQuery)
+        dt = getdata(dsnCompType, dsnCompStr, mQuery)
 
         ' The cursor is restored on both the empty path and the normal path.
         If dt.Rows.Count <= 0 Then
