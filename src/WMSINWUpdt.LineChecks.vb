@@ -28,7 +28,7 @@ Partial Public Class WMSINWUpdt
             If MIs_HelpKey = True Then
                 With DataGridView1
                     If UCase(.Columns(.CurrentCell.ColumnIndex).Name) = "ACCTCODE" Then
-                        DataGridView1.CurrentRow.Cells("acctcode").Value = CType(HelpShow("acctcode", Me.Name, "", "acctcode", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("acctcode").Value = HelpShow("acctcode", Me.Name, "", "acctcode", Val(brancode.Text), "")
                     ElseIf UCase(.Columns(.CurrentCell.ColumnIndex).Name) = "REFDATE" Then
                         ' The flag is reset before the picker opens, so closing it without a pick
                         ' leaves the cell unchanged.
@@ -42,19 +42,19 @@ Partial Public Class WMSINWUpdt
                             DataGridView1.CurrentRow.Cells("REFDATE").Value = Format(sPickDate, "yyyyMMdd")
                         End If
                     ElseIf UCase(.Columns(.CurrentCell.ColumnIndex).Name) = "PROJCODE" Then
-                        DataGridView1.CurrentRow.Cells("projcode").Value = CType(HelpShow("projcode", Me.Name, "", "projcode", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("projcode").Value = HelpShow("projcode", Me.Name, "", "projcode", Val(brancode.Text), "")
                     ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "LOCACODE" Then
-                        DataGridView1.CurrentRow.Cells("locacode").Value = CType(HelpShow("locacode", Me.Name, "", "locacode", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("locacode").Value = HelpShow("locacode", Me.Name, "", "locacode", Val(brancode.Text), "")
                     ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "ITEMCODE" Then
-                        DataGridView1.CurrentRow.Cells("itemcode").Value = CType(HelpShow("itemcode", Me.Name, "", "itemcode", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("itemcode").Value = HelpShow("itemcode", Me.Name, "", "itemcode", Val(brancode.Text), "")
                     ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "REFITEMCODE" Then
-                        DataGridView1.CurrentRow.Cells("refitemcode").Value = CType(HelpShow("refitemcode", Me.Name, "", "refitemcode", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("refitemcode").Value = HelpShow("refitemcode", Me.Name, "", "refitemcode", Val(brancode.Text), "")
                     ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "PKNGUNIT" Then
                         ' The packing-unit column is filled from the unit lookup keyed by unit
                         ' code and shown by unit description.
-                        DataGridView1.CurrentRow.Cells("pkngunit").Value = CType(HelpShow("unitcode", Me.Name, "", "unitdesc", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("pkngunit").Value = HelpShow("unitcode", Me.Name, "", "unitdesc", Val(brancode.Text), "")
                     ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "PCTRCODE" Then
-                        DataGridView1.CurrentRow.Cells("PCTRCODE").Value = CType(HelpShow("PCTRCODE", Me.Name, "", "PCTRCODE", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("PCTRCODE").Value = HelpShow("PCTRCODE", Me.Name, "", "PCTRCODE", Val(brancode.Text), "")
                     End If
                     .Focus()
 
@@ -67,7 +67,7 @@ Partial Public Class WMSINWUpdt
                     ' Typing "?" into the cell opens the lookup in place of a code, and the code
                     ' that comes back is then validated.
                     If DataGridView1.CurrentRow.Cells("locacode").Value = "?" Then
-                        DataGridView1.CurrentRow.Cells("locacode").Value = CType(HelpShow("locacode", Me.Name, "", "locacode", CInt(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("locacode").Value = HelpShow("locacode", Me.Name, "", "locacode", CInt(brancode.Text), "")
                     End If
 
                     ' The table name carries the sYearTag suffix, so the lookup reads the table
@@ -110,7 +110,7 @@ Partial Public Class WMSINWUpdt
                     ' Choosing the H_LOCACODE column always opens the lookup and writes the chosen
                     ' code into the locacode column. It then validates that code the same way a
                     ' typed code is validated.
-                    DataGridView1.CurrentRow.Cells("locacode").Value = CType(HelpShow("locacode", Me.Name, "", "locacode", CInt(brancode.Text), ""), String)
+                    DataGridView1.CurrentRow.Cells("locacode").Value = HelpShow("locacode", Me.Name, "", "locacode", CInt(brancode.Text), "")
                     mQuery = "Select * from icloca" & sYearTag & " "
                     mQuery = mQuery & "where (iscancel is null or iscancel<=0) and brancode=" & Val(brancode.Text) & " "
                     mQuery = mQuery & "and (inactive is null or inactive<=0) "
@@ -136,7 +136,7 @@ Partial Public Class WMSINWUpdt
 
                 ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "ITEMCODE" Then
                     If DataGridView1.CurrentRow.Cells("itemcode").Value = "?" Then
-                        DataGridView1.CurrentRow.Cells("itemcode").Value = CType(HelpShow("itemcode", Me.Name, "", "itemcode", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("itemcode").Value = HelpShow("itemcode", Me.Name, "", "itemcode", Val(brancode.Text), "")
                     End If
 
                     mQuery = "Select a.* "
@@ -190,7 +190,7 @@ Partial Public Class WMSINWUpdt
                 ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "H_ITEMCODE" Then
                     ' The H_ITEMCODE column always opens the item lookup and fills the itemcode
                     ' column. It then runs the same item check as a typed code.
-                    DataGridView1.CurrentRow.Cells("itemcode").Value = CType(HelpShow("itemcode", Me.Name, "", "itemcode", Val(brancode.Text), ""), String)
+                    DataGridView1.CurrentRow.Cells("itemcode").Value = HelpShow("itemcode", Me.Name, "", "itemcode", Val(brancode.Text), "")
                     mQuery = "Select a.* "
                     mQuery = mQuery & "from icitems" & sYearTag & " a "
                     mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) "
@@ -231,7 +231,7 @@ Partial Public Class WMSINWUpdt
                     End If
                 ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "REFITEMCODE" Then
                     If DataGridView1.CurrentRow.Cells("refitemcode").Value = "?" Then
-                        DataGridView1.CurrentRow.Cells("refitemcode").Value = CType(HelpShow("refitemcode", Me.Name, "", "refitemcode", Val(brancode.Text), ""), String)
+                        DataGridView1.CurrentRow.Cells("refitemcode").Value = HelpShow("refitemcode", Me.Name, "", "refitemcode", Val(brancode.Text), "")
                     End If
                     mQuery = "Select a.* "
                     mQuery = mQuery & "from icitems" & sYearTag & " a "
@@ -279,7 +279,7 @@ Partial Public Class WMSINWUpdt
                 ElseIf UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "H_REFITEMCODE" Then
                     ' The H_REFITEMCODE column always opens the reference lookup. The first item
                     ' with that reference code supplies itemcode and itemdesc.
-                    DataGridView1.CurrentRow.Cells("refitemcode").Value = CType(HelpShow("refitemcode", Me.Name, "", "refitemcode", Val(brancode.Text), ""), String)
+                    DataGridView1.CurrentRow.Cells("refitemcode").Value = HelpShow("refitemcode", Me.Name, "", "refitemcode", Val(brancode.Text), "")
                     mQuery = "Select a.* "
                     mQuery = mQuery & "from icitems" & sYearTag & " a "
                     mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) "

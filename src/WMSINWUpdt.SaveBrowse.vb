@@ -84,7 +84,7 @@ Partial Public Class WMSINWUpdt
 
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "Update glmast" & sYearTag & " Set "
-            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
             mQuery = mQuery & "trantype=@trantype,"
             mQuery = mQuery & "corrcode=@corrcode,"
             mQuery = mQuery & "corrdesc=@corrdesc,"
@@ -96,7 +96,7 @@ Partial Public Class WMSINWUpdt
                 mQuery = mQuery & "stocktypecode=" & Val(stocktypedesc.SelectedValue) & ","
             End If
             mQuery = mQuery & "refno=@refno,"
-            mQuery = mQuery & "refdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+            mQuery = mQuery & "refdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
             mQuery = mQuery & "refbrancode=" & Val(refbrancode.SelectedValue) & ","
             mQuery = mQuery & "transcode=@transcode,"
             mQuery = mQuery & "vehicleno=@vehicleno,"
@@ -138,7 +138,7 @@ Partial Public Class WMSINWUpdt
                     If Not check_tranexist(dsnCompType, dsnCompStr, "wmstran" & sYearTag & "", mQuery) Then
                         mQuery = "Insert Into wmstran" & sYearTag & "(brancode,vochtype,vochno,vochdate,tranno,consqty,retqty,balqty,iscancel) "
                         mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & vochtype.Text & "','" & vochno.Text & "',"
-                        mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                        mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                         mQuery = mQuery & mtranno & ",0,0,0,0"
                         mQuery = mQuery + ")"
                         mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
@@ -148,7 +148,7 @@ Partial Public Class WMSINWUpdt
                     End If
 
                     mQuery = "update wmstran" & sYearTag & " set "
-                    mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString() & "',"
+                    mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                     If IsDBNull(DataGridView1.Rows(m).Cells("locacode").Value) Then
                         mQuery = mQuery & "locacode=0,"
                     Else

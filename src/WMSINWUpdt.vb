@@ -36,7 +36,7 @@ Partial Public Class WMSINWUpdt
             Case Keys.Enter
                 ' Only exact type names match, so a subclass such as MaskedTextBox falls to Case
                 ' Else and gets default Enter handling.
-                sControlType = Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                sControlType = Me.ActiveControl.GetType.Name.Trim.ToUpper
                 Select Case sControlType
                     Case ("NumericUpDown").ToUpper
                         SendKeys.Send("{tab}")
@@ -220,7 +220,7 @@ Partial Public Class WMSINWUpdt
             If CurRec <= 0 Then
                 If AddMode = VariantType.Null Then
                     vochno.Text = "**NEW**"
-                    vochdate.Value = Format(mCurrDate, sDTDefaultFMT).ToString
+                    vochdate.Value = Format(mCurrDate, sDTDefaultFMT)
                     BindBranches()
                     ' A new entry defaults the reference branch to the current branch.
                     refbrancode.SelectedValue = Val(brancode.Text)
@@ -240,7 +240,7 @@ Partial Public Class WMSINWUpdt
                         isCancel.Visible = If(IsDBNull(mmRs.Rows(0).Item("iscancel")), False, If(mmRs.Rows(0).Item("iscancel") <= 0, False, True))
 
                         vochno.Text = IIf(IsDBNull(mmRs.Rows(0).Item("vochno")), "", mmRs.Rows(0).Item("vochno"))
-                        vochdate.Value = Format(mmRs.Rows(0).Item("vochdate"), sDTDefaultFMT).ToString
+                        vochdate.Value = Format(mmRs.Rows(0).Item("vochdate"), sDTDefaultFMT)
 
 
                         corrcode.Text = IIf(IsDBNull(mmRs.Rows(0).Item("corrcode")), "", mmRs.Rows(0).Item("corrcode"))
