@@ -6,7 +6,7 @@ Partial Public Class WMSINWUpdt
     Dim ActiInit As VariantType                             'Initialisation Status
     Dim CurRec As VariantType                               'Navigation Pointer
     Dim AddMode As VariantType                              'Append/Edt Mode Status
-    Dim misErrors As VariantType                            'Validation Error Counter
+    Dim misErrors As Integer                                'Validation Error Counter
     Dim mQuery As String                                    'SQL String Pointer
     Dim mErrMessage As String                               'Error String Pointer
     Dim AlowAdd As Boolean                                  'Access Rights for Append Mode
@@ -130,12 +130,12 @@ Partial Public Class WMSINWUpdt
             Dim sPostDate As String
             ddc = vochdate.Value
             sPostDate = ""
-            misErrors = VariantType.Empty
+            misErrors = 0
             sPostDate = getitem(dsnCompType, dsnCompStr, "select max(postdate) as postdate from adsetup ")
             If IsDBNull(sPostDate) Then
             ElseIf Len(Trim(sPostDate)) <= 0 Then
             ElseIf Format(ddc, sDtQuery) <= Trim(sPostDate) Then
-                ntmp = MsgBox("Cannot delete transactions in Posted Period", MsgBoxStyle.OkOnly, "WARNING")
+                MsgBox("Cannot delete transactions in Posted Period", MsgBoxStyle.OkOnly, "WARNING")
                 misErrors += 1
             End If
             If misErrors > 0 Then
@@ -143,7 +143,7 @@ Partial Public Class WMSINWUpdt
             End If
             ntmp = MsgBox("Are You Sure, Cancel this document ?", MsgBoxStyle.YesNo, "Question")
             If ntmp = MsgBoxResult.Yes Then
-                misErrors = VariantType.Empty
+                misErrors = 0
                 mErrMessage = ""
                 mQuery = "Update wmstran" & sYearTag & " set "
                 mQuery &= "iscancel=1 "

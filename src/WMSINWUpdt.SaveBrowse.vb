@@ -9,37 +9,37 @@ Partial Public Class WMSINWUpdt
 
     Private Sub cmdsav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSav.Click
         RefrTotal()
-        Dim mvalidok As Boolean, mu_date As Date, mu_temp As VariantType, m As Integer
+        Dim mvalidok As Boolean, m As Integer
         Dim mu_qty As Double
         misErrors = 0
 
         If misErrors <= 0 And IsDBNull(vochdate.Value) Then
-            mu_temp = MsgBox("Date not properly entered!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Date not properly entered!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
         If misErrors <= 0 And DataGridView1.Rows.Count <= 0 Then
-            mu_temp = MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors <= 0 And Len(Trim(corrcode.Text)) <= 0 Then
-            mu_temp = MsgBox("Invalid Party Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Invalid Party Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
         If misErrors <= 0 And Len(Trim(trantype.Text)) <= 0 Then
-            mu_temp = MsgBox("Invalid Inward Type, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Invalid Inward Type, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
         If misErrors <= 0 And Len(Trim(stocktypedesc.Text)) <= 0 Then
-            mu_temp = MsgBox("Invalid Stock Type, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Invalid Stock Type, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
         If misErrors <= 0 Then
             If Len(Trim(refno.Text)) > 0 And Val(refbrancode.SelectedValue) <= 0 Then
-                mu_temp = MsgBox("Invalid Document Branch Selected, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
+                MsgBox("Invalid Document Branch Selected, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
                 misErrors = misErrors + 1
             End If
         End If
@@ -48,10 +48,9 @@ Partial Public Class WMSINWUpdt
             vochdate.Focus()
             Exit Sub
         End If
-        mu_date = vochdate.Value
         mvalidok = ChckPerd(vochdate.Value)
         If Not mvalidok Then
-            mu_temp = MsgBox("Invalid Date", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Invalid Date", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
         If misErrors > 0 Then
@@ -63,7 +62,7 @@ Partial Public Class WMSINWUpdt
         End If
 
         txtMessage.Text = ""
-        misErrors = Nothing
+        misErrors = 0
         mErrMessage = ""
         mQuery = "brancode=" & Val(brancode.Text) & " and vochtype='" & Trim(vochtype.Text) & "' "
         mQuery = mQuery & "and vochno='" & Trim(vochno.Text) & "' "
