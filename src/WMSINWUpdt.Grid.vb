@@ -20,7 +20,7 @@ Partial Public Class WMSINWUpdt
             If mySqlDR.Rows.Count >= 1 Then
                 ' A null description shows as empty text.
                 corrdesc.Text = IIf(IsDBNull(mySqlDR.Rows(0)("acctdesc")), "", mySqlDR.Rows(0)("acctdesc"))
-            ElseIf AddMode >= 1 Then
+            ElseIf AddMode >= VariantType.Null Then
                 MsgBox("Invalid Code, Please re-enter correct one!")
                 corrcode.Focus()
             End If
@@ -262,7 +262,7 @@ Partial Public Class WMSINWUpdt
         On Error Resume Next
         ' Row values are copied to the edit boxes only while adding or editing. Errors, such as
         ' having no current row, are ignored.
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             locacode.Text = DataGridView1.CurrentRow.Cells("locacode").Value
             itemcode.Text = DataGridView1.CurrentRow.Cells("itemcode").Value
             itemdesc.Text = DataGridView1.CurrentRow.Cells("itemdesc").Value
@@ -278,13 +278,13 @@ Partial Public Class WMSINWUpdt
     End Sub
     Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellClick
         ' For a header click, the row index is -1.
-        If AddMode >= 1 Then Datagridupdate1(e.RowIndex, False, False)
+        If AddMode >= VariantType.Null Then Datagridupdate1(e.RowIndex, False, False)
     End Sub
     Private Sub DataGridView1_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
-        If AddMode >= 1 Then Datagridupdate1(e.RowIndex, False, True)
+        If AddMode >= VariantType.Null Then Datagridupdate1(e.RowIndex, False, True)
     End Sub
     Private Sub DataGridView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             Select Case e.KeyCode
                 Case Keys.F2
                     ' F2 always passes row 0, whatever row is current.

@@ -19,51 +19,51 @@ Partial Public Class WMSINWUpdt
        
         TabControl1.SelectedTab = TabPage1
 
-        If AddMode >= 1 And sEdtdateAlow >= 1 Then
+        If AddMode >= VariantType.Null And sEdtdateAlow >= 1 Then
             vochdate.Enabled = True
         Else
             vochdate.Enabled = False
         End If
-        transcontact.ReadOnly = (AddMode < 1)
-        vehicleno.ReadOnly = (AddMode < 1)
+        transcontact.ReadOnly = (AddMode < VariantType.Null)
+        vehicleno.ReadOnly = (AddMode < VariantType.Null)
 
-        trantype.Enabled = (AddMode >= 1)
-        cmdPick.Enabled = (AddMode >= 1)
+        trantype.Enabled = (AddMode >= VariantType.Null)
+        cmdPick.Enabled = (AddMode >= VariantType.Null)
 
-        corrcode.ReadOnly = (AddMode < 1)
-        h_corrcode.Enabled = (AddMode >= 1)
+        corrcode.ReadOnly = (AddMode < VariantType.Null)
+        h_corrcode.Enabled = (AddMode >= VariantType.Null)
         corrdesc.ReadOnly = True
-        remarks.ReadOnly = (AddMode < 1)
-        refno.ReadOnly = (AddMode < 1)
-        DataGridView1.ReadOnly = (AddMode < 1)
-        BAdd.Enabled = (AddMode >= 1)
-        BDel.Enabled = (AddMode >= 1)
+        remarks.ReadOnly = (AddMode < VariantType.Null)
+        refno.ReadOnly = (AddMode < VariantType.Null)
+        DataGridView1.ReadOnly = (AddMode < VariantType.Null)
+        BAdd.Enabled = (AddMode >= VariantType.Null)
+        BDel.Enabled = (AddMode >= VariantType.Null)
 
-        txtlocacode.Visible = (AddMode >= 1)
-        locacode.Visible = (AddMode >= 1)
-        txtitemdesc.Visible = (AddMode >= 1)
-        itemdesc.Visible = (AddMode >= 1)
-        txtitemid.Visible = (AddMode >= 1)
-        itemcode.Visible = (AddMode >= 1)
-        txtstockqty.Visible = (AddMode >= 1)
-        stockqty.Visible = (AddMode >= 1)
-        stocktypedesc.Enabled = (AddMode >= 1)
+        txtlocacode.Visible = (AddMode >= VariantType.Null)
+        locacode.Visible = (AddMode >= VariantType.Null)
+        txtitemdesc.Visible = (AddMode >= VariantType.Null)
+        itemdesc.Visible = (AddMode >= VariantType.Null)
+        txtitemid.Visible = (AddMode >= VariantType.Null)
+        itemcode.Visible = (AddMode >= VariantType.Null)
+        txtstockqty.Visible = (AddMode >= VariantType.Null)
+        stockqty.Visible = (AddMode >= VariantType.Null)
+        stocktypedesc.Enabled = (AddMode >= VariantType.Null)
 
-        transcode.ReadOnly = (AddMode < 1)
-        h_transcode.Enabled = (AddMode >= 1)
+        transcode.ReadOnly = (AddMode < VariantType.Null)
+        h_transcode.Enabled = (AddMode >= VariantType.Null)
         transname.ReadOnly = True
-        vehicleno.ReadOnly = (AddMode < 1)
-        transcontact.ReadOnly = (AddMode < 1)
-        fromlocation.ReadOnly = (AddMode < 1)
-        tolocation.ReadOnly = (AddMode < 1)
-        refbrancode.Enabled = (AddMode >= 1)
+        vehicleno.ReadOnly = (AddMode < VariantType.Null)
+        transcontact.ReadOnly = (AddMode < VariantType.Null)
+        fromlocation.ReadOnly = (AddMode < VariantType.Null)
+        tolocation.ReadOnly = (AddMode < VariantType.Null)
+        refbrancode.Enabled = (AddMode >= VariantType.Null)
 
         If CurRec <> VariantType.Empty Then
             cmdPick.Enabled = False
             trantype.Enabled = False
         End If
         On Error Resume Next
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             Me.locacode.Text = Me.DataGridView1.CurrentRow.Cells(1).Value
             Me.itemcode.Text = Me.DataGridView1.CurrentRow.Cells("itemcode").Value
             Me.itemdesc.Text = Me.DataGridView1.CurrentRow.Cells("itemdesc").Value
@@ -95,9 +95,9 @@ Partial Public Class WMSINWUpdt
         If AddMode = VariantType.Empty Then
             cmdSwBranch.Enabled = True
             cmdNew.Enabled = AlowAdd
-            cmdEdt.Enabled = AlowEdt And (CurRec > 0 And Not isCancel.Visible)
-            cmdDel.Enabled = AlowDel And (CurRec > 0 And Not isCancel.Visible)
-            cmdPrnt.Enabled = AlowPrnt And (CurRec > 0 And Not isCancel.Visible)
+            cmdEdt.Enabled = AlowEdt And (CurRec > VariantType.Empty And Not isCancel.Visible)
+            cmdDel.Enabled = AlowDel And (CurRec > VariantType.Empty And Not isCancel.Visible)
+            cmdPrnt.Enabled = AlowPrnt And (CurRec > VariantType.Empty And Not isCancel.Visible)
             cmdSav.Enabled = False
             cmdRev.Enabled = False
             cmdExt.Enabled = True

@@ -14,7 +14,7 @@ Partial Public Class WMSINWUpdt
 
         ' The branch can only be switched outside add mode, and an empty lookup result leaves the
         ' current branch untouched.
-        If AddMode <= 0 Then
+        If AddMode <= VariantType.Empty Then
             mBranCode = ""
             mBranCode = HelpShow("brancode", Me.Name, Me.brancode.Text, "brancode", Val(Me.brancode.Text), "")
 
@@ -36,15 +36,15 @@ Partial Public Class WMSINWUpdt
 
                 ' Switching branch drops back to browse mode and clears the current record before
                 ' InitReco runs.
-                AddMode = 0
-                CurRec = 0
+                AddMode = VariantType.Empty
+                CurRec = VariantType.Empty
                 InitReco()
             End If
         End If
     End Sub
 
     Private Sub cartamnt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If AddMode < 1 Then Exit Sub
+        If AddMode < VariantType.Null Then Exit Sub
         RefrTotal()
     End Sub
 
@@ -52,7 +52,7 @@ Partial Public Class WMSINWUpdt
     End Sub
 
     Private Sub trantype_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles trantype.TextChanged
-        If AddMode < 1 Then Exit Sub
+        If AddMode < VariantType.Null Then Exit Sub
         ' Labels change only in add mode, and any text other than the three listed keeps the
         ' previous captions. These captions are reused as headings on the printed note.
         Select Case UCase(trantype.Text)
@@ -73,7 +73,7 @@ Partial Public Class WMSINWUpdt
 
     Private Sub h_refno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_refno.Click
 
-        If AddMode < 1 Then Exit Sub
+        If AddMode < VariantType.Null Then Exit Sub
         ' This test is exact and case-sensitive, unlike the UCase match in trantype_TextChanged.
         ' Every other type, OTHERS included, looks up sales invoices.
         If trantype.Text = "PURCHASES" Then
@@ -96,7 +96,7 @@ Partial Public Class WMSINWUpdt
 
         Dim xRes As Object
 
-        If AddMode < 1 Then Exit Sub
+        If AddMode < VariantType.Null Then Exit Sub
         ' Nothing is loaded without a reference number.
         If Len(Trim(refno.Text)) = 0 Then Exit Sub
 
@@ -470,7 +470,7 @@ Partial Public Class WMSINWUpdt
     End Function
 
     Private Sub h_transcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_transcode.Click
-        If AddMode < 1 Then Exit Sub
+        If AddMode < VariantType.Null Then Exit Sub
         ' Account lookups use the screen's own branch, while the reference-number lookup uses the
         ' reference branch.
         Me.transcode.Text = HelpShow("acctcode", Me.Name, Me.transcode.Text, "acctcode", Val(Me.brancode.Text), "")
@@ -478,7 +478,7 @@ Partial Public Class WMSINWUpdt
     End Sub
 
     Private Sub transcode_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles transcode.KeyDown
-        If AddMode < 1 Then Exit Sub
+        If AddMode < VariantType.Null Then Exit Sub
         ' F2 opens the same account lookup as the help button.
         If e.KeyCode = Keys.F2 Then
             Me.transcode.Text = HelpShow("acctcode", Me.Name, Me.transcode.Text, "acctcode", Val(Me.brancode.Text), "")

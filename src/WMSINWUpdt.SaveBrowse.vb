@@ -231,7 +231,7 @@ Partial Public Class WMSINWUpdt
             MsgBox("Saving Failed ...... " & Trim(mErrMessage))
         Else
             mCurrDate = vochdate.Value
-            AddMode = Nothing
+            AddMode = VariantType.Empty
             CurRec = VariantType.Null
             RefrForm()
             ActiForm()
@@ -239,8 +239,8 @@ Partial Public Class WMSINWUpdt
     End Sub
 
     Private Sub cmdrev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRev.Click
-        CurRec = Nothing
-        AddMode = Nothing
+        CurRec = VariantType.Empty
+        AddMode = VariantType.Empty
         InitReco()
     End Sub
 
@@ -252,7 +252,7 @@ Partial Public Class WMSINWUpdt
             Exit Sub
         End If
         vochno.Text = mhelpstr
-        AddMode = Nothing
+        AddMode = VariantType.Empty
         InitReco()
     End Sub
 
@@ -276,7 +276,7 @@ Partial Public Class WMSINWUpdt
         End If
         If Not (Len(Trim(mu_cur)) = 0) Then
             vochno.Text = mu_cur
-            AddMode = Nothing
+            AddMode = VariantType.Empty
             InitReco()
         End If
     End Sub
@@ -301,20 +301,20 @@ Partial Public Class WMSINWUpdt
         End If
         If Not (Len(Trim(mu_cur)) = 0) Then
             vochno.Text = mu_cur
-            AddMode = Nothing
+            AddMode = VariantType.Empty
             InitReco()
         End If
     End Sub
 
     Private Sub h_corrcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_corrcode.Click
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             corrcode.Text = HelpShow("acctcode", Name, corrcode.Text, "acctcode", CInt(Val(refbrancode.SelectedValue)), "")
             corrcode.Focus()
         End If
     End Sub
 
     Private Sub corrcode_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles corrcode.KeyDown
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             If e.KeyCode = Keys.F2 Then
                 corrcode.Text = HelpShow("acctcode", Name, corrcode.Text, "acctcode", CInt(Val(refbrancode.SelectedValue)), "")
                 corrcode.Focus()

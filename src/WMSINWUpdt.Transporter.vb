@@ -19,7 +19,7 @@ Partial Public Class WMSINWUpdt
       If dt.Rows.Count >= 1 Then
         ' Only the first matching row is used.
         transname.Text = IIf(IsDBNull(dt.Rows(0)("acctdesc")) = True, "", dt.Rows(0)("acctdesc"))
-      ElseIf AddMode >= 1 Then
+      ElseIf AddMode >= VariantType.Null Then
         MsgBox("Invalid Code, Please re-enter Transporter one!")
         transcode.Focus()
       End If

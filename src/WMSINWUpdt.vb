@@ -217,7 +217,7 @@ Partial Public Class WMSINWUpdt
 
             ' CurRec <= 0 means no record was found. A blank form marked **NEW** is set up only in
             ' add mode.
-            If CurRec <= 0 Then
+            If CurRec <= VariantType.Empty Then
                 If AddMode = VariantType.Null Then
                     vochno.Text = "**NEW**"
                     vochdate.Value = Format(mCurrDate, sDTDefaultFMT)
