@@ -10,16 +10,16 @@ Partial Public Class WMSINWUpdt
     Private Sub corrcode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles corrcode.LostFocus
         ' Cleared first, so the description stays blank if the code is empty or not found.
         corrdesc.Text = ""
-        Dim mySqlDR As DataTable
+        Dim mySqlDT As DataTable
         If Len(Trim(corrcode.Text)) Then
             ' The typed code goes as a parameter, so a quote or backslash in it stays part of the code. A
             ' non-numeric branch value gives Val 0.
             mQuery = "Select * from glaccts" & sYearTag & " where brancode=" & Val(refbrancode.SelectedValue) & " and acctcode=@acctcode "
-            mySqlDR = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery, New MySqlParameter("@acctcode", corrcode.Text))
+            mySqlDT = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery, New MySqlParameter("@acctcode", corrcode.Text))
             ' If several accounts match, only the first row's description is used.
-            If mySqlDR.Rows.Count >= 1 Then
+            If mySqlDT.Rows.Count >= 1 Then
                 ' A null description shows as empty text.
-                corrdesc.Text = IIf(IsDBNull(mySqlDR.Rows(0)("acctdesc")), "", mySqlDR.Rows(0)("acctdesc"))
+                corrdesc.Text = IIf(IsDBNull(mySqlDT.Rows(0)("acctdesc")), "", mySqlDT.Rows(0)("acctdesc"))
             ElseIf AddMode >= VariantType.Null Then
                 MsgBox("Invalid Code, Please re-enter correct one!")
                 corrcode.Focus()
@@ -229,7 +229,7 @@ Partial Public Class WMSINWUpdt
         ' Existing rows are cleared before the columns are rebuilt.
         DataGridView1.Rows.Clear()
         SetupGridView()
-        Dim mySqlDR As DataTable
+        Dim mySqlDT As DataTable
         ' A blank voucher number leaves the grid empty.
         If Len(Trim(vochno.Text)) Then
             mQuery = "Select b.tranno,b.locacode,b.itemcode,c.refitemcode,c.itemdesc,b.qty "
@@ -240,17 +240,17 @@ Partial Public Class WMSINWUpdt
             mQuery = mQuery & "where b.brancode=" & Val(brancode.Text) & " "
             mQuery = mQuery & "and b.vochtype='" & Replace(vochtype.Text, "'", "''") & "' and b.vochno='" & Replace(vochno.Text, "'", "''") & "' "
             mQuery = mQuery & "order by b.tranno "
-            mySqlDR = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery)
+            mySqlDT = DBFunctions.getdata(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery)
             Dim txtval() As String
 
-            For i As Integer = 0 To mySqlDR.Rows.Count() - 1
+            For i As Integer = 0 To mySqlDT.Rows.Count() - 1
                 ' Lines with no item code are skipped, but numbering still uses the result index.
                 ' If the second of three lines is skipped, the rows show 1 and 3.
-                If Not IsDBNull(mySqlDR.Rows(i)("itemcode")) Then
+                If Not IsDBNull(mySqlDT.Rows(i)("itemcode")) Then
                     ' The values are added by position, so this order must match the column order
                     ' in SetupGridView: number, store, store button, item code, item button, ref
                     ' code, ref button, description, pieces.
-                    txtval = {i + 1, IIf(IsDBNull(mySqlDR.Rows(i)("locacode")), " ", mySqlDR.Rows(i)("locacode")), "", IIf(IsDBNull(mySqlDR.Rows(i)("itemcode")), " ", mySqlDR.Rows(i)("itemcode")), "", IIf(IsDBNull(mySqlDR.Rows(i)("refitemcode")), " ", mySqlDR.Rows(i)("refitemcode")), "", IIf(IsDBNull(mySqlDR.Rows(i)("itemdesc")), " ", mySqlDR.Rows(i)("itemdesc")), IIf(IsDBNull(mySqlDR.Rows(i)("qty")), 0, mySqlDR.Rows(i)("qty"))}
+                    txtval = {i + 1, IIf(IsDBNull(mySqlDT.Rows(i)("locacode")), " ", mySqlDT.Rows(i)("locacode")), "", IIf(IsDBNull(mySqlDT.Rows(i)("itemcode")), " ", mySqlDT.Rows(i)("itemcode")), "", IIf(IsDBNull(mySqlDT.Rows(i)("refitemcode")), " ", mySqlDT.Rows(i)("refitemcode")), "", IIf(IsDBNull(mySqlDT.Rows(i)("itemdesc")), " ", mySqlDT.Rows(i)("itemdesc")), IIf(IsDBNull(mySqlDT.Rows(i)("qty")), 0, mySqlDT.Rows(i)("qty"))}
                     DataGridView1.Rows.Add(txtval)
 
                 End If

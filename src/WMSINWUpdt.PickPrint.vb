@@ -279,7 +279,7 @@ Partial Public Class WMSINWUpdt
         Dim MyString As System.Text.StringBuilder
         'Text.StringBuilder is used to build a string(myString) - faster than Using &
         Dim strHead, strHead1 As String
-        Dim xCol, xCol1, Ctr As Integer
+        Dim xRow, xCol, Ctr As Integer
         MyString = New System.Text.StringBuilder()
         MyString.Append("<html xmlns='http://www.w3.org/1999/xhtml'>")
         MyString.Append("<head>")
@@ -393,21 +393,21 @@ Partial Public Class WMSINWUpdt
             End If
         Next
         MyString.Append("</tr>")
-        For xCol = 0 To myTable.Rows.Count - 1
+        For xRow = 0 To myTable.Rows.Count - 1
             MyString.Append("<tr align='left' valign='top'>")
-            For xCol1 = 0 To myTable.Columns.Count - 1
-                If strHead.Contains(myTable.Columns(xCol1).ColumnName.ToUpper) = True Then
+            For xCol = 0 To myTable.Columns.Count - 1
+                If strHead.Contains(myTable.Columns(xCol).ColumnName.ToUpper) = True Then
                     ' TRANNO and QTY are right-aligned as numbers; every other printed column is
                     ' left-aligned.
-                    If strHead1.Contains(myTable.Columns(xCol1).ColumnName.ToUpper) = True Then
+                    If strHead1.Contains(myTable.Columns(xCol).ColumnName.ToUpper) = True Then
                         MyString.Append("<td align='right' valign='top' style='border: solid 1px blue;'>")
                         ' A null field appends as an empty string, so missing values print as
                         ' blank cells.
-                        MyString.Append(myTable.Rows(xCol).Item(xCol1))
+                        MyString.Append(myTable.Rows(xRow).Item(xCol))
                         MyString.Append("</td>")
                     Else
                         MyString.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
-                        MyString.Append(myTable.Rows(xCol).Item(xCol1))
+                        MyString.Append(myTable.Rows(xRow).Item(xCol))
                         MyString.Append("</td>")
                     End If
                 End If
